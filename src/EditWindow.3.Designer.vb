@@ -1,0 +1,49 @@
+Partial Class EditWindow
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtMojisu As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripMenuItem_End As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Settei As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Version As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LabelEx1 As labelEx
+    Friend WithEvents cmbZoom As ComboBox
+    Friend WithEvents lblZoom As labelEx
+    Friend WithEvents ToolStripMenuItem_SaveN As ToolStripMenuItem
+    Friend WithEvents btnCSVSelect As Button
+    Friend WithEvents pnlCSV As Panel
+    Friend WithEvents pnlZoom As Panel
+    Friend WithEvents lblCSVFile As TextBox
+    Friend WithEvents optMojiT_3 As RadioButton
+    Friend WithEvents optMojiT_2 As RadioButton
+    Friend WithEvents cmbBarCodeFont As ComboBox
+    Friend WithEvents cmbQRCodeFont As ComboBox
+    Friend WithEvents btnPrinterPropaty As Button
+    Friend WithEvents lblDenpyoNo As labelEx
+    Friend WithEvents Hizuke As labelEx
+    Friend WithEvents LabelEx2 As labelEx
+    Friend WithEvents grpFont As Panel
+    Friend WithEvents pnlMojiTop As Panel
+    Friend WithEvents grpSen As Panel
+    Friend WithEvents pnlLineTop As Panel
+    Friend WithEvents grpBarCode As Panel
+    Friend WithEvents pnlBCTop As Panel
+    Friend WithEvents LabelEx3 As labelEx
+    Friend WithEvents grpQRCode As Panel
+    Friend WithEvents pnlQRTop As Panel
+    Friend WithEvents grpGazou As Panel
+    Friend WithEvents pnlGazouTop As Panel
+    Friend WithEvents pnlPrinterName As Panel
+    Friend WithEvents lblPrinter As labelEx
+    Friend WithEvents picButtonU_0 As PictureBox
+    Friend WithEvents picButtonD_0 As PictureBox
+    Friend WithEvents Panel23 As Panel
+    Friend WithEvents picButtonU_6 As PictureBox
+    Friend WithEvents picButtonD_6 As PictureBox
+    Friend WithEvents picButtonU_5 As PictureBox
+    Friend WithEvents picButtonD_5 As PictureBox
+    Friend WithEvents picButtonU_4 As PictureBox
+    Friend WithEvents picButtonD_4 As PictureBox
+    Friend WithEvents picButtonU_3 As PictureBox
+    Friend WithEvents picButtonD_3 As PictureBox
+    Friend WithEvents picButtonU_2 As PictureBox
+End Class
