@@ -1,0 +1,5 @@
+Module mdlMain
+    <STAThread()>
+    Public Sub Main()
+    End Sub
+End Module
