@@ -206,7 +206,7 @@ SstDirEnd:
                 ' Any result other than 15 means some or all of the databases are missing from the
                 ' chosen folder.
                 If gfFileCheck() <> 15 Then
-                    Call gfMsgBox("指定した場所には一部または、" & vbCrLf & "全部のデータベースが見つかりません！！")
+                    Call gfMsgBoxP("指定した場所には一部または、" & vbCrLf & "全部のデータベースが見つかりません！！")
                     ' If the databases are not created, a start-up run is ended; otherwise the
                     ' dialog stays open on the same folder.
                     If Not gfCreateDataBase(0) Then

@@ -52,4 +52,10 @@ Partial Public Class EditWindow
         MyBase.Dispose(disposing)
     End Sub
 
+    ' ---- 未実装 (CSV) ----
+    ''' <summary>
+    ''' 選択中の項目 (mvCurControl.Index) の CSV 列を CSVSettei3 で選ぶ。
+    ''' </summary>
+    Private Sub RtnCSV列選択()
+    End Sub
 End Class

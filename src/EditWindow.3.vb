@@ -408,4 +408,7 @@ gtrapEnd:
         gv漢字フォントサイズ(3) = 103
     End Sub
 
+    ' ---- 未実装 (保存) ----
+    Private Function btnSaveClick(ByVal mode As Short) As Boolean
+    End Function
 End Class

@@ -421,4 +421,51 @@ Partial Public Class EditWindow
             End Select
         Next
     End Sub
+
+    ' ---- 未実装 (キャンバス) ----
+    Private Sub Rtn再描画()
+    End Sub
+
+    Private Sub SetControlSettei(ByVal t As Short, ByVal idx As Short)
+    End Sub
+
+    Private Sub btnSetControlClick(ByVal idx As Short)
+    End Sub
+
+    Private Sub SaveControlRireki()
+    End Sub
+
+    Private Sub InitComboBox()
+    End Sub
+
+    Private Sub Set文字情報(ByVal idx As Short, ByVal x As Integer, ByVal y As Integer, ByVal flag As Short)
+    End Sub
+
+    Private Sub Get直線長さ()
+    End Sub
+
+    Private Function Distance_DotAndLine(ByVal p As Vector2D, ByVal a As Vector2D, ByVal b As Vector2D) As Double
+    End Function
+
+    Private Sub setsize_txtNyuryoku(ByVal s As String)
+    End Sub
+
+    Private Sub picButtonU_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    End Sub
+
+    Private Sub picButtonU_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    End Sub
+
+    Private Sub picButtonD_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    End Sub
+
+    Private Sub picButtonD_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    End Sub
+
+    ''' <summary>
+    ''' ラベル1枚分の全項目を gvObjectOrder の順に g へ描く (キャンバス・印刷・プレビュー共通)。座標はキャンバスのドット × zoom。
+    ''' printing = True で選択枠なし、日付・時間は描く時点で計算。csvRow >= 0 なら CSV 項目に gvCSVData(Retsusu - 1, csvRow)。
+    ''' </summary>
+    Friend Sub Rtnラベル描画(ByVal g As Graphics, ByVal zoom As Single, ByVal printing As Boolean, ByVal csvRow As Integer)
+    End Sub
 End Class

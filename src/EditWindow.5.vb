@@ -355,4 +355,17 @@ Partial Public Class EditWindow
             Call Rtn再描画()
         End If
     End Sub
+
+    ' ---- 未実装 (プロパティ) ----
+    Private Sub optMojiT_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub optMojiB_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub optMojiQ_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub chkFontStyle_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
 End Class

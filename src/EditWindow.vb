@@ -182,4 +182,7 @@ Partial Public Class EditWindow
 
     Private mvErrMsg As String
 
+    ' ---- 未実装 ----
+    Public Sub Betsugamen()
+    End Sub
 End Class

@@ -18,7 +18,7 @@ Friend Class LicenseNinsyoSelect
 		' + プロシージャスタート時の処理 +
 		'-- ファンクションキー対応 --
 		If gvFuncKeyCode(9) = 0 Then
-			gvFuncKeyCode(9) = vbKeyF10
+			gvFuncKeyCode(9) = Keys.F10
 		End If
 		
 		Select Case KeyAscii

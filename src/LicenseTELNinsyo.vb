@@ -25,7 +25,7 @@ Friend Class LicenseTELNinsyo
 
         ' An unset (zero) slot 9 is given F10 here, on every key press.
         If gvFuncKeyCode(9) = 0 Then
-            gvFuncKeyCode(9) = vbKeyF10
+            gvFuncKeyCode(9) = Keys.F10
         End If
 
         Select Case KeyCode
@@ -33,10 +33,10 @@ Friend Class LicenseTELNinsyo
             Case gvFuncKeyCode(11)
                 gvReturnVal = "CANCEL"
                 Me.Close()
-            Case vbKeyReturn, vbKeyDown
+            Case Keys.Return, Keys.Down
                 SendKeys.SendWait("{TAB}")
                 KeyCode = 0
-            Case vbKeyUp
+            Case Keys.Up
                 SendKeys.SendWait("+{TAB}")
                 KeyCode = 0
         End Select

@@ -27,7 +27,7 @@ Public Class PasswordInput
         Dim KeyCode As Short = e.KeyCode
 
         Select Case KeyCode
-            Case vbKeyReturn
+            Case Keys.Return
                 KeyCode = 0
                 Call OKClick()
         End Select

@@ -1183,4 +1183,16 @@ Module mdlPublicAPI
         Y = sBmpHead.biHeight
 
     End Sub
+
+    ''' <summary>
+    ''' インストール済みプリンタの情報。ポートは無いのでプリンタ名を入れ、使えないプリンタは Status に
+    ''' PRINTER_STATUS_NOT_AVAILABLE (&H1000) を立てる。
+    ''' </summary>
+    Public Function GetPrinterInfo(ByVal name As String) As PRINTER_INFO_2
+        Dim ps As New System.Drawing.Printing.PrinterSettings With {.PrinterName = name}
+        GetPrinterInfo.pPrinterName = name
+        GetPrinterInfo.pPortName = name
+        GetPrinterInfo.pDriverName = ""
+        If Not ps.IsValid Then GetPrinterInfo.Status = &H1000
+    End Function
 End Module

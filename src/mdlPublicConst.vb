@@ -551,4 +551,20 @@ Module mdlPublicConst
     ''' focus colour for every later reader.
     ''' </summary>
     Public gcFocusColor As Color = Color.Khaki
+
+    'DBaseDirectory
+    Public Const gcPRODUCT_NAME As String = gcApriTitle
+    Public Const gcExecute As Short = gc実行
+    Public Const gcCancel As Short = gc中止
+    Public Const gcBaseData As Short = 10
+    Public Const gcNotDefault As Short = 0
+    Public Const gcDefault As Short = 1
+
+    'ラベル項目の種類
+    Public Enum LABEL_TEXTTYPE
+        LABEL_CSV = 1
+    End Enum
+    Public Enum LABEL_OBJTYPE
+        LABEL_BARCODE = gcTypeBarCode
+    End Enum
 End Module

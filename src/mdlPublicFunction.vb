@@ -3290,10 +3290,10 @@ ErrorHandler:
             End If
             ' The wait keeps processing window messages so the form keeps responding; Timer counts
             ' seconds since midnight.
-            st = Timer
+            st = DateAndTime.Timer
             Do
                 System.Windows.Forms.Application.DoEvents()
-                If (Timer - st) > 3 Then
+                If (DateAndTime.Timer - st) > 3 Then
                     Exit Do
                 End If
             Loop

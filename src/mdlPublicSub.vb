@@ -174,7 +174,7 @@ ErrHundler:
 
         Call gsSetHourGlassCursor()
         With ConditionForm
-            .Show()
+            .ShowDialog()
             .Text = cp
             .Message.Text = st
             ' fBorderCase is true, so the gauge really shows 0%.
@@ -235,7 +235,7 @@ ErrHundler:
         If PasswordC = "" Then Exit Function
 
         With PasswordInput2
-            .Show()
+            .ShowDialog()
             .Dispose()
         End With
 

@@ -114,7 +114,7 @@ Public Class wndTimeType
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
 
-        If gvFuncKeyCode(9) = 0 Then gvFuncKeyCode(9) = VB6.KeyCodeConstants.vbKeyF10
+        If gvFuncKeyCode(9) = 0 Then gvFuncKeyCode(9) = Keys.F10
 
         Select Case KeyCode
             Case gvFuncKeyCode(11)

@@ -1,0 +1,3 @@
+Public Class DataGridviewEx
+    Inherits DataGridView
+End Class

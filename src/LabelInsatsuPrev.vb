@@ -1,0 +1,3 @@
+Public Class LabelInsatsuPrev
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds LabelCanvas with its tests and runs them under Mono and Xvfb (README: "Tests").
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build LabelCanvas.Tests.vbproj -c Release -v q -nologo
+runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -name xunit.console.exe | head -1)
+export LANG=ja_JP.UTF-8 MONO_IOMAP=all
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" bin/Release/LabelCanvas.Tests.dll -parallel none
