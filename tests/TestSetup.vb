@@ -15,4 +15,11 @@ Friend Module TestSetup
         gfCreateDataBase(1)
         Return d
     End Function
+
+    ''' <summary>
+    ''' Calls a form's own Private handler or routine, as its controls' events would.
+    ''' </summary>
+    Friend Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, args)
+    End Function
 End Module
