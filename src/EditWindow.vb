@@ -182,7 +182,24 @@ Partial Public Class EditWindow
 
     Private mvErrMsg As String
 
-    ' ---- 未実装 ----
+    ''' <summary>
+    ''' 別画面 (wndZenmen) から、この画面を前面に出す。
+    ''' </summary>
     Public Sub Betsugamen()
+        Me.Activate()
+    End Sub
+
+    Private Sub ToolStripMenuItem_Settei_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Settei.Click
+        BBaseDirectory2.ShowDialog()
+        BBaseDirectory2.Dispose()
+    End Sub
+
+    Private Sub ToolStripMenuItem_Version_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Version.Click
+        MsgBox(gcApriTitle & vbCrLf & "Version " & My.Application.Info.Version.ToString, MsgBoxStyle.Information, gcApriTitle)
+    End Sub
+
+    Private Sub btnMenuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMenuHelp.Click
+        wndHelp.ShowDialog()
+        wndHelp.Dispose()
     End Sub
 End Class
