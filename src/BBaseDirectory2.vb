@@ -301,7 +301,7 @@ SetIniString_Error:
 
     End Sub
 	
-	Private Sub chkAddBK_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub chkAddBK_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkAddBK.CheckStateChanged
 		mvUseBackPath2 = chkAddBK.CheckState
 		
 		Select Case mvUseBackPath2
@@ -322,7 +322,7 @@ SetIniString_Error:
 		
 	End Sub
 	
-	Private Sub DirList_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub DirList_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DirList.Change
 		
 		gsSetHourGlassCursor()
 		FileList.Path = DirList.Path
@@ -332,7 +332,7 @@ SetIniString_Error:
 		
 	End Sub
 	
-	Private Sub DirList2_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub DirList2_Change(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DirList2.Change
 		
 		gsSetHourGlassCursor()
 		FileList2.Path = DirList2.Path
@@ -342,7 +342,7 @@ SetIniString_Error:
 		
 	End Sub
 	
-	Private Sub DriveList_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub DriveList_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DriveList.SelectedIndexChanged
 
         On Error GoTo DriveList_Change_Error
 
@@ -365,7 +365,7 @@ DriveList_Change_Error:
 
     End Sub
 	
-	Private Sub DriveList2_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub DriveList2_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DriveList2.SelectedIndexChanged
 
         On Error GoTo DriveList2_Change_Error
 
@@ -386,13 +386,13 @@ DriveList2_Change_Error:
 
     End Sub
 	
-	Private Sub FileKind_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub FileKind_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FileKind.SelectedIndexChanged
 		
 		ChangeFileKind(0)
 		
 	End Sub
 	
-	Private Sub FileKind2_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub FileKind2_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FileKind2.SelectedIndexChanged
 		
 		ChangeFileKind(1)
 		
@@ -440,6 +440,11 @@ DriveList2_Change_Error:
 	Private Sub BBaseDirectory2_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		
 		Dim ii As Short
+		' The designer registers no control array elements; they are registered here by name.
+		For ii = 0 To 1 : FunctionKey.SetIndex(Controls.Find("_FunctionKey_" & ii, True)(0), ii) : Next
+		For ii = 0 To 4 : optType.SetIndex(Controls.Find("_optType_" & ii, True)(0), ii) : Next
+		For ii = 0 To 6 : chkYoubi.SetIndex(Controls.Find("_chkYoubi_" & ii, True)(0), ii) : Next
+		For ii = 0 To 7 : Label1.SetIndex(Controls.Find("_Label1_" & ii, True)(0), ii) : Next
 		
 		gsFormPosition(Me, True)
 		
@@ -513,7 +518,7 @@ DriveList2_Change_Error:
 		
 	End Sub
 	
-	Private Sub HizukeA_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub HizukeA_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HizukeA.TextChanged
 		
         If mvChangeEvent Then
 
@@ -523,7 +528,7 @@ DriveList2_Change_Error:
 		
 	End Sub
 	
-    Private Sub HizukeA_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub HizukeA_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HizukeA.Enter
 
         If ReadData() = False Then Exit Sub
 
@@ -535,7 +540,7 @@ DriveList2_Change_Error:
 
     End Sub
 	
-	Private Sub HizukeI_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub HizukeI_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HizukeI.TextChanged
 		
 		If mvChangeEvent Then
 			
@@ -545,7 +550,7 @@ DriveList2_Change_Error:
 		
 	End Sub
 	
-    Private Sub HizukeI_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub HizukeI_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HizukeI.Enter
 
         If ReadData() = False Then Exit Sub
 

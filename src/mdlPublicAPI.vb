@@ -47,13 +47,10 @@ Module mdlPublicAPI
 
 
     Public Declare Function SetClassLong Lib "user32" Alias "SetClassLongA" (ByVal hwnd As Int32, ByVal nIndex As Int32, ByVal dwNewLong As Int32) As Int32
-    Public Declare Function LoadCursorFromFile Lib "user32" Alias "LoadCursorFromFileA" (ByVal lpFileName As String) As Int32
     Public Declare Function LoadCursor Lib "user32" Alias "LoadCursorA" (ByVal hInstance As Int32, ByVal lpCursorName As String) As Int32
-    Public Declare Function SetCursor Lib "user32" (ByVal hCursor As Int32) As Int32
 
     Public Declare Function MakeSureDirectoryPathExists Lib "imagehlp.dll" (ByVal DirPath As String) As Int32    'フォルダする
     Public Declare Function StretchBlt Lib "gdi32" (ByVal hdc As Int32, ByVal x As Int32, ByVal Y As Int32, ByVal nWidth As Int32, ByVal nHeight As Int32, ByVal hSrcDC As Int32, ByVal xSrc As Int32, ByVal ySrc As Int32, ByVal nSrcWidth As Int32, ByVal nSrcHeight As Int32, ByVal dwRop As Int32) As Int32    '画像を拡大縮小してコピー
-    Public Declare Function GetVolumeInformation Lib "KERNEL32" Alias "GetVolumeInformationA" (ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As String, ByVal nVolumeNameSize As Int32, ByRef lpVolumeSerialNumber As Int32, ByRef lpMaximumComponentLength As Int32, ByRef lpFileSystemFlags As Int32, ByVal lpFileSystemNameBuffer As String, ByVal nFileSystemNameSize As Int32) As Int32    'System フォルダ  取得
 
     Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Int32, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Int32) As Int32
     Public Declare Function InternetAttemptConnect Lib "wininet.dll" (ByVal dwReserved As Int32) As Int32
@@ -113,8 +110,6 @@ Module mdlPublicAPI
     Public Declare Function IcmpCloseHandle Lib "icmp.dll" (ByVal IcmpHandle As Int32) As Int32
     Public Declare Function IcmpSendEcho Lib "icmp.dll" (ByVal IcmpHandle As Int32, ByVal DestinationAddress As Int32, ByVal RequestData As String, ByVal RequestSize As Int16, ByRef RequestOptions As ip_option_information, ByRef ReplyBuffer As icmp_echo_reply, ByVal ReplySize As Int32, ByVal Timeout As Int32) As Int32
     Public Declare Function inet_addr Lib "Wsock32" (ByVal cp As String) As Int32
-    Public Declare Function GetSystemMenu Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal bRevert As IntPtr) As IntPtr
-    Public Declare Function RemoveMenu Lib "user32.dll" (ByVal hMenu As IntPtr, ByVal nPosition As IntPtr, ByVal wFlags As IntPtr) As IntPtr
     Public Declare Function StartDoc Lib "gdi32" Alias "StartDocA" (ByVal hdc As Int32, ByRef lpdi As DOCINFO) As Int32
     Public Declare Function StartPage Lib "gdi32" (ByVal hdc As Int32) As Int32
     Public Declare Function AbortDoc Lib "gdi32" (ByVal hdc As Int32) As Int32
@@ -124,7 +119,6 @@ Module mdlPublicAPI
     Public Declare Function CreateFont Lib "gdi32" Alias "CreateFontA" (ByVal H As Int32, ByVal W As Int32, ByVal E As Int32, ByVal O As Int32, ByVal p4 As Int32, ByVal i As Int32, ByVal u As Int32, ByVal S As Int32, ByVal C As Int32, ByVal OP As Int32, ByVal CP As Int32, ByVal Q As Int32, ByVal PAF As Int32, ByVal F As String) As Int32
     Public Declare Function GetStockObject Lib "gdi32" (ByVal fnObject As Int32) As Int32
     Public Declare Function FillRect Lib "user32" (ByVal hdc As Int32, ByRef lpRect As mdlPublicAPICmm.RECT, ByVal hBrush As Int32) As Int32
-    Public Declare Function SHInvokePrinterCommand Lib "Shell32.dll" Alias "SHInvokePrinterCommandA" (ByVal hwnd As Int32, ByVal uAction As Int32, ByVal lpBuf1 As String, ByVal lpBuf2 As String, ByVal fModal As Int32) As Int32
 
 #End Region
     Public Const KEY_LENGTH As Int16 = 4

@@ -32,7 +32,6 @@ Module mdlPublicAPICmm
     Public Const SND_PURGE As Short = &H40
 
     ' API宣言
-    Public Declare Function GetDesktopWindow Lib "user32" () As Int32
 
     Public Declare Function CreateRoundRectRgn Lib "gdi32" (ByVal x1 As Int32, ByVal y1 As Int32, ByVal X2 As Int32, ByVal y2 As Int32, ByVal X3 As Int32, ByVal Y3 As Int32) As Int32
     Public Declare Function SelectClipRgn Lib "gdi32" (ByVal hdc As Int32, ByVal hRgn As Int32) As Int32
@@ -40,7 +39,6 @@ Module mdlPublicAPICmm
     ''' After a successful call the system owns hRgn, so it must not be deleted.
     ''' </summary>
     Public Declare Function SetWindowRgn Lib "user32" (ByVal hwnd As Int32, ByVal hRgn As Int32, ByVal bRedraw As Boolean) As Int32
-    Public Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Int32, ByRef lpRect As RECT) As Int32
 
     ''' <summary>
     ''' lpBuffer must already hold nSize characters; the return is the length written, or the size
