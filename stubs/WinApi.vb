@@ -49,15 +49,21 @@ Public Module WinApi
             r = If(c.Parent Is Nothing, c.Bounds, c.Parent.RectangleToScreen(c.Bounds))
         End If
         If lpRect Is Nothing Then Return 0
-        Dim t As Type = lpRect.GetType()
-        Dim boxed As Object = Activator.CreateInstance(t)
-        t.GetField("Left").SetValue(boxed, r.Left)
-        t.GetField("Top").SetValue(boxed, r.Top)
-        t.GetField("Right").SetValue(boxed, r.Right)
-        t.GetField("Bottom").SetValue(boxed, r.Bottom)
+        ' Typed ValueType, not Object: Visual Basic would copy a boxed structure held in an Object
+        ' before each SetValue, and the fields would be set on the copies.
+        Dim boxed As ValueType = CType(Activator.CreateInstance(lpRect.GetType()), ValueType)
+        SetField(boxed, "Left", r.Left)
+        SetField(boxed, "Top", r.Top)
+        SetField(boxed, "Right", r.Right)
+        SetField(boxed, "Bottom", r.Bottom)
         lpRect = boxed
         Return 1
     End Function
+
+    Private Sub SetField(ByVal boxed As ValueType, ByVal name As String, ByVal value As Int32)
+        Dim f As Reflection.FieldInfo = boxed.GetType().GetField(name)
+        If f IsNot Nothing Then f.SetValue(boxed, value)
+    End Sub
 
     ''' <summary>No cursor files here: every file gives the wait cursor's handle.</summary>
     Public Function LoadCursorFromFile(ByVal lpFileName As String) As Int32
