@@ -62,7 +62,7 @@ Module mdlMain
         gvBackPathG2 = gvDataPath
         gvBackPathK2 = gvDataPath
         gvMVEDirPath = gvProgPath & "\MVE\"
-        If Dir(gvWorkPath, FileAttribute.Directory) = "" Then MkDir(gvWorkPath)
+        IO.Directory.CreateDirectory(gvWorkPath)
 
         For i = 0 To 11
             gvFuncKeyCode(i) = Keys.F1 + i
@@ -72,9 +72,11 @@ Module mdlMain
         gvNormalFont = New Font("MS UI Gothic", 9)
         gvLineColor0 = Color.White
         gvLineColor1 = Color.FromArgb(230, 240, 255)
-        For i = 0 To 5
-            gvifCmbBox(i) = i
-        Next
+        gvifCmbBox(0) = JAVA_POS_POSPRINTER_PORT_WLAN
+        gvifCmbBox(1) = JAVA_POS_POSPRINTER_PORT_NETWORK
+        gvifCmbBox(2) = JAVA_POS_POSPRINTER_PORT_BLUETOOTH
+        gvifCmbBox(3) = JAVA_POS_POSPRINTER_PORT_USB
+        gvifCmbBox(4) = JAVA_POS_POSPRINTER_PORT_SERIAL
         gvHostName = Environment.MachineName
 
         Call gsSetLabelInfoSelect(0, 108, 51)

@@ -567,4 +567,18 @@ Module mdlPublicConst
     Public Enum LABEL_OBJTYPE
         LABEL_BARCODE = gcTypeBarCode
     End Enum
+
+    'ラベルプリンタのインターフェース種別 (gvifCmbBox の値; 各 Case が読む CitizenPrinterInfo の項目の順)
+    Public Const JAVA_POS_POSPRINTER_PORT_WLAN As Integer = 0
+    Public Const JAVA_POS_POSPRINTER_PORT_NETWORK As Integer = 3
+    Public Const JAVA_POS_POSPRINTER_PORT_BLUETOOTH As Integer = 4
+    Public Const JAVA_POS_POSPRINTER_PORT_USB As Integer = 5
+    Public Const JAVA_POS_POSPRINTER_PORT_SERIAL As Integer = 1
+
+    ''' <summary>
+    ''' 検索するインターフェースの gvifCmbBox の添字 (0 LAN, 1 USB)。
+    ''' </summary>
+    Public Function getCMBINTERFACE() As Short
+        Return 1
+    End Function
 End Module
