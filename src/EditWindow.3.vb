@@ -40,37 +40,9 @@ Partial Public Class EditWindow
         If gvApriEnd Then
             ' While mvFormShow is False, closing skips the save prompt entirely.
             If mvFormShow = True Then
-                If mv内容変更 = True Then
-                    ' The current file path reaches wndSyuryoSelect through gvReturnVal, and the
-                    ' choice comes back in gvEndType.
-                    gvReturnVal = mvFilePath
-
-                    wndSyuryoSelect.ShowDialog()
-                    wndSyuryoSelect.Dispose()
-
-                    ' A result of 0 saves, 1 closes without saving, and 2 leaves iRtn at 0, which
-                    ' cancels the close and keeps the editor open.
-                    Select Case gvEndType
-                        Case 0
-                            ' A layout never saved goes through btnSaveClick(0) and one loaded
-                            ' from a file through btnSaveClick(1). The window closes only if the
-                            ' save reports success, so a failed or abandoned save keeps the layout
-                            ' open.
-                            If mv新規登録 = True Then
-                                If btnSaveClick(0) Then
-                                    iRtn = 1
-                                End If
-                            Else
-                                If btnSaveClick(1) Then
-                                    iRtn = 1
-                                End If
-                            End If
-                        Case 1
-                            iRtn = 1
-                        Case 2
-
-                    End Select
-                Else
+                ' A failed or abandoned save, or Cancel, leaves iRtn at 0 and keeps the editor
+                ' open.
+                If Rtn保存確認() Then
                     iRtn = 1
                 End If
             Else
@@ -341,6 +313,7 @@ gtrapEnd:
         mvPanelY0 = PictureBox1.Top
 
         mv新規登録 = True
+        mv別PCファイル = False
         mvFilePath = ""
 
         gvControlCnt = 0
@@ -408,7 +381,658 @@ gtrapEnd:
         gv漢字フォントサイズ(3) = 103
     End Sub
 
-    ' ---- 未実装 (保存) ----
-    Private Function btnSaveClick(ByVal mode As Short) As Boolean
+    Private Sub EditWindow_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' The first screen opens from Timer1 once the window is on screen.
+        Timer1.Interval = 10
+        Timer1.Start()
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Timer1.Stop()
+
+        mvFormShow = True
+
+        ' 初期画面: 新規作成 or 登録済みラベルを選択. Cancelling either way comes back here;
+        ' closing it without a choice leaves the editor with an empty label.
+        Do
+            wndSyokai.ShowDialog()
+            wndSyokai.Dispose()
+            Select Case gvReturnVal
+                Case "NEW"
+                    If Rtnラベルサイズ選択() Then
+                        Call Setキャンバス()
+                        Exit Do
+                    End If
+                Case "OLD"
+                    If Rtnラベル選択() Then Exit Do
+                Case Else
+                    Call Setキャンバス()
+                    Exit Do
+            End Select
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Asks through wndSyuryoSelect whether to save a changed label. True when the caller may go
+    ''' on: saved, not to be saved, or nothing changed.
+    ''' </summary>
+    Private Function Rtn保存確認() As Boolean
+        ' Text still being typed on the canvas becomes an object first.
+        Call btnSetControlClick(0)
+
+        If mv内容変更 = False Then Return True
+
+        ' The current file path reaches wndSyuryoSelect through gvReturnVal, and the choice
+        ' comes back in gvEndType: 0 save, 1 don't save, 2 cancel.
+        gvReturnVal = mvFilePath
+
+        wndSyuryoSelect.ShowDialog()
+        wndSyuryoSelect.Dispose()
+
+        Select Case gvEndType
+            Case 0
+                ' A layout never saved goes through btnSaveClick(0) and one loaded from a file
+                ' through btnSaveClick(1).
+                If mv新規登録 = True Then
+                    Return btnSaveClick(0)
+                Else
+                    Return btnSaveClick(1)
+                End If
+            Case 1
+                Return True
+        End Select
+        Return False
     End Function
+
+    ''' <summary>
+    ''' The label size of a new label: the printer's paper (wndPrinterSelect, 終了), or after 次へ a
+    ''' preset or own size (wndLabelSelect, wndNewLabel). False when cancelled.
+    ''' </summary>
+    Private Function Rtnラベルサイズ選択() As Boolean
+        Do
+            gvReturnVal = ""
+            wndPrinterSelect.ShowDialog()
+            wndPrinterSelect.Dispose()
+            Select Case gvReturnVal
+                Case "OK"
+                    ' The paper page has already set gvLabelInfo through gsSetラベルサイズ.
+                    Return True
+                Case "NEXT"
+                    wndLabelSelect.ShowDialog()
+                    wndLabelSelect.Dispose()
+                    If gvReturnVal = "OK" Then Return True
+                Case Else
+                    Return False
+            End Select
+        Loop
+    End Function
+
+    ''' <summary>
+    ''' The canvas for gvLabelInfo's size in mm (twice the label, the label in the middle), the
+    ''' first history slot for the label as it stands, and a redraw.
+    ''' </summary>
+    Private Sub Setキャンバス()
+        With gvLabelInfo
+            .LabelWidthpix = .LabelWidthmm * gcMilliToPix
+            .LabelHeightpix = .LabelHeightmm * gcMilliToPix
+            .LabelWidthpixB = .LabelWidthpix * 2
+            .LabelHeightpixB = .LabelHeightpix * 2
+            .LabelpixL = .LabelWidthpix / 2
+            .LabelpixT = .LabelHeightpix / 2
+            .LabelWidthdev = .LabelWidthmm * 4
+            .LabelHeightdev = .LabelHeightmm * 4
+        End With
+
+        Call SetPrinterLabel()
+
+        ' SaveControlRireki moves to the next slot, so from -1 it fills slot 0.
+        gvControlRirekiCnt = -1
+        Call SaveControlRireki()
+        mv内容変更 = False
+
+        Call Rtn再描画()
+    End Sub
+
+    Private Sub ToolStripMenuItem_New_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_New.Click
+        If Rtn保存確認() = False Then Exit Sub
+
+        Call ClearData()
+        ' Cancelled, the label keeps its size.
+        Call Rtnラベルサイズ選択()
+        Call Setキャンバス()
+    End Sub
+
+    Private Sub ToolStripMenuItem_Read_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Read.Click
+        If Rtn保存確認() = False Then Exit Sub
+
+        Call Rtnラベル選択()
+    End Sub
+
+    Private Sub ToolStripMenuItem_Save_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Save.Click
+        Call btnSetControlClick(0)
+        If mv新規登録 = True Then
+            Call btnSaveClick(0)
+        Else
+            Call btnSaveClick(1)
+        End If
+    End Sub
+
+    Private Sub ToolStripMenuItem_SaveN_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_SaveN.Click
+        Call btnSetControlClick(0)
+        Call btnSaveClick(0)
+    End Sub
+
+    Private Sub ToolStripMenuItem_Delete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Delete.Click
+        Call btnSetControlClick(0)
+
+        If gfMsgBox("管理番号：" & mvDenpyoNo & " のラベルを削除しますか？", MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "Label Canvas") <> MsgBoxResult.Ok Then Exit Sub
+
+        Call Rtnラベル削除(gvConnectD)
+
+        Call ClearData()
+        Call Setキャンバス()
+    End Sub
+
+    Private Sub ToolStripMenuItem_Clear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Clear.Click
+        Call btnSetControlClick(0)
+
+        ' The size, file and number stay; the history can bring the objects back.
+        gvControlCnt = 0
+        Call ps選択(-1)
+        Call SaveControlRireki()
+        Call Rtn再描画()
+    End Sub
+
+    Private Sub ToolStripMenuItem_End_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_End.Click
+        ' FormClosing asks about saving, backs up and ends.
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the label in LBD.LB and in its .mve file. mode 0 asks for the file (新規 or 名前を付けて
+    ''' 保存; a label saved before then takes a new number), 1 overwrites mvFilePath. False when
+    ''' cancelled or failed.
+    ''' </summary>
+    Private Function btnSaveClick(ByVal mode As Short) As Boolean
+        Dim sfd As SaveFileDialog
+        Dim path As String
+        Dim cat As ADOX.Catalog
+        Dim db As ADODB.Connection
+
+        On Error GoTo gtrapEnd
+
+        Call ReadData()
+
+        If mode = 0 Or mvFilePath = "" Then
+            sfd = New SaveFileDialog
+            sfd.InitialDirectory = gvMVEDirPath
+            sfd.Filter = "ラベルデータファイル(*.mve)|*.mve"
+            If mvFilePath = "" Then
+                sfd.FileName = "新しいファイル.mve"
+            Else
+                sfd.FileName = System.IO.Path.GetFileName(mvFilePath)
+            End If
+            If sfd.ShowDialog() <> DialogResult.OK Then Return False
+            path = sfd.FileName
+            ' Saved under another name, a saved label becomes a new one.
+            If mv新規登録 = False Then mvDenpyoNo = GetDenpyoNo()
+        Else
+            path = mvFilePath
+        End If
+
+        ' A label from another PC's file takes a number of this PC.
+        If mv別PCファイル = True Then mvDenpyoNo = GetDenpyoNo()
+
+        Call Rtnラベル書込(gvConnectD, path)
+
+        ' The .mve file holds the same two tables with this label alone.
+        If System.IO.File.Exists(path) Then System.IO.File.Delete(path)
+        cat = New ADOX.Catalog
+        cat.Create(pfMVE接続(path))
+        db = New ADODB.Connection
+        db.Open(pfMVE接続(path))
+        Call labeldatad_MakeTable(db, "labeldatad")
+        Call labeldatam_MakeTable(db, "labeldatam")
+        Call Rtnラベル書込(db, path)
+        db.Close()
+
+        mvFilePath = path
+        mv新規登録 = False
+        mv別PCファイル = False
+        mv内容変更 = False
+        lblDenpyoNo.Text = "管理番号：" & mvDenpyoNo
+        lblFileName.Text = System.IO.Path.GetFileName(path)
+        Call Set日付(gfDateToStr())
+        ToolStripMenuItem_Delete.Enabled = True
+
+        Return True
+gtrapEnd:
+        gfMsgBoxP("ラベルを保存できませんでした。" & vbCrLf & Err.Description)
+        Return False
+    End Function
+
+    Private Function pfMVE接続(ByVal path As String) As String
+        Return "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & ";Jet OLEDB:Engine Type=5;"
+    End Function
+
+    ''' <summary>
+    ''' Runs sql on db with v as the values of its ? marks, in order.
+    ''' </summary>
+    Private Sub RtnSQL実行(ByVal db As ADODB.Connection, ByVal sql As String, ByVal ParamArray v() As Object)
+        Dim cmd As New ADODB.Command
+        Dim i As Short
+        Dim t As ADODB.DataTypeEnum
+
+        cmd.ActiveConnection = db
+        cmd.CommandText = sql
+        For i = 0 To v.Length - 1
+            If TypeOf v(i) Is String Then
+                t = ADODB.DataTypeEnum.adVarWChar
+            ElseIf TypeOf v(i) Is Byte() Then
+                t = ADODB.DataTypeEnum.adLongVarBinary
+            Else
+                t = ADODB.DataTypeEnum.adDouble
+            End If
+            cmd.Parameters.Append(cmd.CreateParameter("p" & i, t, ADODB.ParameterDirectionEnum.adParamInput, 255, v(i)))
+        Next
+        cmd.Execute()
+    End Sub
+
+    Private Sub Rtnラベル削除(ByVal db As ADODB.Connection)
+        Call RtnSQL実行(db, "DELETE FROM labeldatam WHERE denpyono = ?", mvDenpyoNo)
+        Call RtnSQL実行(db, "DELETE FROM labeldatad WHERE denpyono = ?", mvDenpyoNo)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the label under mvDenpyoNo into db's labeldatad and labeldatam, replacing its rows.
+    ''' path is the .mve file. Booleans are stored as -1/0, nagasa in tenths of a mm, objectorder
+    ''' as the object's depth in gvObjectOrder, an image as PNG bytes.
+    ''' </summary>
+    Private Sub Rtnラベル書込(ByVal db As ADODB.Connection, ByVal path As String)
+        Dim i As Short
+        Dim z(999) As Short
+        Dim title As String
+        Dim img As Object
+        Dim ms As System.IO.MemoryStream
+
+        title = txtTitle.Text
+        If title = "" Then title = System.IO.Path.GetFileNameWithoutExtension(path)
+
+        Call Rtnラベル削除(db)
+
+        Call RtnSQL実行(db, "INSERT INTO labeldatad (denpyono, title, hizuke, jikan, labelwidth, labelheight, filepath, sheetname, injihani, datafilepath, hakkenprinter, dataconvert1)" &
+                           " VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, 0)",
+                           mvDenpyoNo, title, gfDateToStr(), gfTimeToStr(), gvLabelInfo.LabelWidthmm, gvLabelInfo.LabelHeightmm,
+                           gvCSVDataH.FilePath, gvCSVDataH.sheetname, gvCSVDataH.injihani, path, gvDeviceName)
+
+        For i = 0 To gvControlCnt - 1
+            z(gvObjectOrder(i)) = i
+        Next
+
+        For i = 0 To gvControlCnt - 1
+            With gvControl(i)
+                img = Nothing
+                If Not .GazouImage Is Nothing Then
+                    ms = New System.IO.MemoryStream
+                    .GazouImage.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
+                    img = ms.ToArray()
+                End If
+                Call RtnSQL実行(db, "INSERT INTO labeldatam (denpyono, meisaino, meisyo, text, barcodetext, x0, y0, x1, y1, w, h, waku_x0, waku_y0, waku_x1, waku_y1," &
+                                   " fontsizeidx, fontnameidx, controltype, widthidx, fontbold, fontunderline, fontitalic, fonttorikesi, fonthanten, barcodesyuruivalidx, texttype," &
+                                   " gazoupath, kaiten, fillpatternidx, baiwIdx, baihIdx, showbcmoji, qrsize, mojisu, gazouimage, retsusu, datetype, barcodefont, fontname," &
+                                   " nagasa, suihei, objectorder, orikaesi, kaigyoryo, propo, nissufugou, nissu, ketakugiri)" &
+                                   " VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
+                                   mvDenpyoNo, i, .Meisyo, .Text, .BarCodeText, .x0, .y0, .x1, .y1, .w, .h, .waku_x0, .waku_y0, .waku_x1, .waku_y1,
+                                   .FontSizeIdx, .FontNameIdx, .t, .WidthIdx, .FontBold, .FontUnderLine, .FontItalic, .FontTorikesi, .FontHanten, .BarCodeSyuruiValIdx, .TextType,
+                                   .GazouPath, .Kaiten, .FillPatternIdx, .BaiWIdx, .BaiHIdx, .ShowBCMoji, .QRSize, .Mojisu, img, .Retsusu, .DateType, .barcodefont, .FontName,
+                                   CInt(.Nagasa * 10), .Suihei, z(i), .Orikaesi, .Kaigyoryo, .Propo, .nissufugou, .nissu, .Ketakugiri)
+            End With
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' DenpyoWindow: a label of the list (gv伝票.DenpyoNo) or an .mve file (gv伝票.FileName, no
+    ''' number). False when nothing was chosen or it could not be read.
+    ''' </summary>
+    Private Function Rtnラベル選択() As Boolean
+        Dim db As ADODB.Connection
+        Dim rs As ADODB.Recordset
+        Dim no As String
+        Dim fn As String
+
+        On Error GoTo gtrapEnd
+
+        DenpyoWindow.ShowDialog()
+        DenpyoWindow.Dispose()
+
+        no = gv伝票.DenpyoNo
+        fn = gv伝票.FileName
+        If no = "" And fn = "" Then Return False
+
+        Call ClearData()
+
+        If no <> "" Then
+            Call Rtnラベル読込(gvConnectD, no)
+        Else
+            db = New ADODB.Connection
+            db.Open(pfMVE接続(fn))
+            Call Rtnラベル読込(db, "")
+            db.Close()
+
+            mvFilePath = fn
+
+            ' A file saved on this PC has its row here with the same path; any other file is
+            ' from another PC and gets a number of its own when saved.
+            mv別PCファイル = True
+            rs = New ADODB.Recordset
+            rs.Open("SELECT * FROM labeldatad", gvConnectD)
+            Do While rs.EOF = False
+                If rs.Fields("denpyono").Value = mvDenpyoNo And rs.Fields("datafilepath").Value & "" = fn Then mv別PCファイル = False
+                rs.MoveNext()
+            Loop
+            rs.Close()
+        End If
+
+        lblFileName.Text = System.IO.Path.GetFileName(mvFilePath)
+        ToolStripMenuItem_Delete.Enabled = Not mv別PCファイル
+        Call Setキャンバス()
+
+        Return True
+gtrapEnd:
+        gfMsgBoxP("ラベルを読み込めませんでした。" & vbCrLf & Err.Description)
+        Call ClearData()
+        Call Setキャンバス()
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Reads the label no ("" = the first, as in an .mve file) from db into gvLabelInfo (mm),
+    ''' gvCSVDataH, gvControl and gvObjectOrder. The fields not stored come from the value arrays
+    ''' and the panels' defaults.
+    ''' </summary>
+    Private Sub Rtnラベル読込(ByVal db As ADODB.Connection, ByVal no As String)
+        Dim rs As ADODB.Recordset
+        Dim i As Short
+        Dim img As Object
+
+        rs = New ADODB.Recordset
+
+        ' Rows are picked here rather than in the SQL, which takes no values.
+        rs.Open("SELECT * FROM labeldatad", db)
+        With rs
+            Do While .EOF = False
+                If no = "" Or .Fields("denpyono").Value = no Then Exit Do
+                .MoveNext()
+            Loop
+            If .EOF = True Then Err.Raise(5, , "管理番号：" & no)
+
+            mvDenpyoNo = .Fields("denpyono").Value
+            mvFilePath = .Fields("datafilepath").Value & ""
+            mv新規登録 = False
+            Call Set日付(.Fields("hizuke").Value & "")
+            gvLabelInfo.LabelWidthmm = .Fields("labelwidth").Value
+            gvLabelInfo.LabelHeightmm = .Fields("labelheight").Value
+            gvCSVDataH.FilePath = .Fields("filepath").Value & ""
+            gvCSVDataH.sheetname = .Fields("sheetname").Value & ""
+            gvCSVDataH.injihani = .Fields("injihani").Value & ""
+            ' The data file is read again when printing.
+            gvCSVDataH.KoushinNitiji = ""
+            If .Fields("hakkenprinter").Value & "" <> "" Then gvDeviceName = .Fields("hakkenprinter").Value
+            .Close()
+        End With
+
+        lblDenpyoNo.Text = "管理番号：" & mvDenpyoNo
+        lblCSVFile.Text = gvCSVDataH.FilePath
+
+        rs.Open("SELECT * FROM labeldatam ORDER BY meisaino", db)
+        With rs
+            Do While .EOF = False
+                If .Fields("denpyono").Value = mvDenpyoNo Then
+                    i = .Fields("meisaino").Value
+                    gvControl(i) = New ControlType
+                    gvControl(i).Meisyo = .Fields("meisyo").Value & ""
+                    gvControl(i).t = .Fields("controltype").Value
+                    gvControl(i).Text = .Fields("text").Value & ""
+                    gvControl(i).BarCodeText = .Fields("barcodetext").Value & ""
+                    gvControl(i).x0 = .Fields("x0").Value
+                    gvControl(i).y0 = .Fields("y0").Value
+                    gvControl(i).x1 = .Fields("x1").Value
+                    gvControl(i).y1 = .Fields("y1").Value
+                    gvControl(i).w = .Fields("w").Value
+                    gvControl(i).h = .Fields("h").Value
+                    gvControl(i).waku_x0 = .Fields("waku_x0").Value
+                    gvControl(i).waku_y0 = .Fields("waku_y0").Value
+                    gvControl(i).waku_x1 = .Fields("waku_x1").Value
+                    gvControl(i).waku_y1 = .Fields("waku_y1").Value
+                    gvControl(i).FontSizeIdx = .Fields("fontsizeidx").Value
+                    gvControl(i).FontNameIdx = .Fields("fontnameidx").Value
+                    gvControl(i).FontName = .Fields("fontname").Value & ""
+                    gvControl(i).WidthIdx = .Fields("widthidx").Value
+                    gvControl(i).FontBold = .Fields("fontbold").Value
+                    gvControl(i).FontUnderLine = .Fields("fontunderline").Value
+                    gvControl(i).FontItalic = .Fields("fontitalic").Value
+                    gvControl(i).FontTorikesi = .Fields("fonttorikesi").Value
+                    gvControl(i).FontHanten = .Fields("fonthanten").Value
+                    gvControl(i).BarCodeSyuruiValIdx = .Fields("barcodesyuruivalidx").Value
+                    gvControl(i).TextType = .Fields("texttype").Value
+                    gvControl(i).GazouPath = .Fields("gazoupath").Value & ""
+                    gvControl(i).Kaiten = .Fields("kaiten").Value
+                    gvControl(i).FillPatternIdx = .Fields("fillpatternidx").Value
+                    gvControl(i).BaiWIdx = .Fields("baiwIdx").Value
+                    gvControl(i).BaiHIdx = .Fields("baihIdx").Value
+                    gvControl(i).ShowBCMoji = .Fields("showbcmoji").Value
+                    gvControl(i).QRSize = .Fields("qrsize").Value
+                    gvControl(i).Mojisu = .Fields("mojisu").Value
+                    gvControl(i).Retsusu = .Fields("retsusu").Value
+                    gvControl(i).DateType = .Fields("datetype").Value
+                    gvControl(i).barcodefont = .Fields("barcodefont").Value & ""
+                    gvControl(i).Nagasa = .Fields("nagasa").Value / 10
+                    gvControl(i).Suihei = .Fields("suihei").Value
+                    gvObjectOrder(.Fields("objectorder").Value) = i
+                    gvControl(i).Orikaesi = .Fields("orikaesi").Value
+                    gvControl(i).Kaigyoryo = .Fields("kaigyoryo").Value
+                    gvControl(i).Propo = .Fields("propo").Value
+                    gvControl(i).nissufugou = .Fields("nissufugou").Value
+                    gvControl(i).nissu = .Fields("nissu").Value
+                    gvControl(i).Ketakugiri = .Fields("ketakugiri").Value
+                    img = .Fields("gazouimage").Value
+                    If TypeOf img Is Byte() Then
+                        gvControl(i).GazouImage = New Bitmap(New System.IO.MemoryStream(CType(img, Byte())))
+                    End If
+                    Call Set項目の値(i)
+                    gvControlCnt = gvControlCnt + 1
+                End If
+                .MoveNext()
+            Loop
+            .Close()
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' The fields of gvControl(i) that are not stored, from its indexes as the panels give them.
+    ''' The font index follows the font name, since the font list is this PC's.
+    ''' </summary>
+    Private Sub Set項目の値(ByVal i As Short)
+        With gvControl(i)
+            Select Case .t
+                Case 1
+                    .FontNameIdx = cmbFont.Items.IndexOf(.FontName)
+                    If .FontNameIdx = -1 Then .FontNameIdx = mvDefaultFontIdx
+                    .FontSyubetsu = mvFontList(.FontNameIdx).Syubetsu
+                    .PtrFontIndex = mvFontList(.FontNameIdx).PtrFontIndex
+                    .FontSize = pfFontSizeList(.FontSyubetsu)(.FontSizeIdx)
+                    .BaiW = mv倍率Val(.BaiWIdx)
+                    .BaiH = mv倍率Val(.BaiHIdx)
+                Case 2, 3
+                    .Width = mv線幅(.WidthIdx)
+                    .FillPattern = mv塗りつぶし(.FillPatternIdx)
+                Case 4
+                    .BarCodeSyuruiVal = mvBarCodeSyuruiVal(.BarCodeSyuruiValIdx)
+                    ' The bar width and QR level combos are hidden: ClearData has left their
+                    ' defaults.
+                    .BarCodeHaba = cmbBarCodeHaba.SelectedIndex
+                Case 5
+                    .QRErrLevel = cmbQRErrLevel.SelectedIndex
+                Case 6
+                    .BaiW = mv倍率ValG(.BaiWIdx)
+                    .BaiH = .BaiW
+                    If .GazouImage Is Nothing And System.IO.File.Exists(.GazouPath) Then .GazouImage = New Bitmap(.GazouPath)
+            End Select
+        End With
+    End Sub
+
+    Private Sub ToolStripMenuItem_R_Copy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_R_Copy.Click
+        If mvCurControl.Index = -1 Then Exit Sub
+        gvControlCopy.CopyObject(gvControl(mvCurControl.Index))
+    End Sub
+
+    Private Sub ToolStripMenuItem_R_Paste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_R_Paste.Click
+        Dim i As Short
+        Dim s As String
+        Dim dx As Single
+        Dim dy As Single
+
+        If gvControlCopy.t = 0 Then Exit Sub
+
+        ' A new object with a name of its own, at the last mouse position on the canvas.
+        i = pf項目追加(gvControlCopy.t)
+        s = gvControl(i).Meisyo
+        gvControl(i).CopyObject(gvControlCopy)
+        With gvControl(i)
+            .Meisyo = s
+            dx = mvMouseMoveX - .x0
+            dy = mvMouseMoveY - .y0
+            .x0 = .x0 + dx
+            .x1 = .x1 + dx
+            .y0 = .y0 + dy
+            .y1 = .y1 + dy
+        End With
+
+        Call ps選択(i)
+        Call SetDrugwaku()
+        Call SaveControlRireki()
+        Call SetControlSettei(gvControl(i).t, i)
+        Call Rtn再描画()
+    End Sub
+
+    Private Sub ToolStripMenuItem_R_Del_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_R_Del.Click
+        Dim sakujo(999) As Boolean
+        Dim idx(999) As Short
+        Dim i As Short
+        Dim n As Short
+
+        If mvCurControl.Index = -1 Then Exit Sub
+
+        For i = 0 To 999
+            If mvCurControl.IndexList(i) = -1 Then Exit For
+            sakujo(mvCurControl.IndexList(i)) = True
+        Next
+
+        ' The objects left move down over the gaps; idx is each one's new index.
+        n = 0
+        For i = 0 To gvControlCnt - 1
+            If sakujo(i) = False Then
+                gvControl(n) = gvControl(i)
+                idx(i) = n
+                n = n + 1
+            End If
+        Next
+
+        n = 0
+        For i = 0 To gvControlCnt - 1
+            If sakujo(gvObjectOrder(i)) = False Then
+                gvObjectOrder(n) = idx(gvObjectOrder(i))
+                n = n + 1
+            End If
+        Next
+        gvControlCnt = n
+
+        Call ps選択(-1)
+        Call SetControlSettei(0, -1)
+        Call SaveControlRireki()
+        Call Rtn再描画()
+    End Sub
+
+    Private Sub ToolStripMenuItem_R_Front_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_R_Front.Click
+        Call Rtn重なり順(True)
+    End Sub
+
+    Private Sub ToolStripMenuItem_R_Back_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_R_Back.Click
+        Call Rtn重なり順(False)
+    End Sub
+
+    ''' <summary>
+    ''' Moves the selected object to the end (front) or the start (back) of gvObjectOrder.
+    ''' </summary>
+    Private Sub Rtn重なり順(ByVal front As Boolean)
+        Dim i As Short = mvCurControl.Index
+        Dim k As Integer
+
+        If i = -1 Then Exit Sub
+
+        k = Array.IndexOf(gvObjectOrder, i, 0, CInt(gvControlCnt))
+        If front Then
+            Array.Copy(gvObjectOrder, k + 1, gvObjectOrder, k, CInt(gvControlCnt) - 1 - k)
+            gvObjectOrder(gvControlCnt - 1) = i
+        Else
+            Array.Copy(gvObjectOrder, 0, gvObjectOrder, 1, k)
+            gvObjectOrder(0) = i
+        End If
+
+        Call SaveControlRireki()
+        Call Rtn再描画()
+    End Sub
+
+    Private Sub EditWindow_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        Dim dx As Short
+        Dim dy As Short
+        Dim ii As Short
+
+        Select Case e.KeyCode
+            Case gvFuncKeyCode(0)
+                ' 印刷
+                Call InvokeOnClick(picPrint, EventArgs.Empty)
+                Exit Sub
+            Case gvFuncKeyCode(11)
+                ' 終了
+                Me.Close()
+                Exit Sub
+        End Select
+
+        ' Keys typed into a box stay there; dummyobject holds the focus for the canvas.
+        If TypeOf Me.ActiveControl Is TextBox Or (TypeOf Me.ActiveControl Is ComboBox And Me.ActiveControl IsNot dummyobject) Then Exit Sub
+
+        Select Case e.KeyCode
+            Case Keys.Delete
+                Call ToolStripMenuItem_R_Del_Click(Me, EventArgs.Empty)
+                Exit Sub
+            Case Keys.Left
+                dx = -mcグリッド幅
+            Case Keys.Right
+                dx = mcグリッド幅
+            Case Keys.Up
+                dy = -mcグリッド幅
+            Case Keys.Down
+                dy = mcグリッド幅
+            Case Else
+                Exit Sub
+        End Select
+
+        e.Handled = True
+        If mvCurControl.Index = -1 Then Exit Sub
+
+        For ii = 0 To 999
+            If mvCurControl.IndexList(ii) = -1 Then Exit For
+            With gvControl(mvCurControl.IndexList(ii))
+                .x0 = .x0 + dx
+                .x1 = .x1 + dx
+                .y0 = .y0 + dy
+                .y1 = .y1 + dy
+            End With
+        Next
+
+        Call SetDrugwaku()
+        Call SaveControlRireki()
+        Call Rtn再描画()
+    End Sub
 End Class
