@@ -244,8 +244,8 @@ Public Class wndPrinterSelect
                     btnMenu(mc終了).Enabled = True
                     btnMenu(mc終了).BackColor = Color.White
 
-                    btnMenu(mc次へ).Enabled = False
-                    btnMenu(mc次へ).BackColor = mvMukouCol
+                    ' 次へ stays usable on the paper page: it goes on to a preset or own label
+                    ' size (NEXT).
 
                     ' Must come before Set用紙サイズ, which reads gvDeviceName.
                     gvDeviceName = ListPrinter.Items(ListPrinter.SelectedIndex)
