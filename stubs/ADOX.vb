@@ -79,8 +79,9 @@ Namespace ADOX
         End Sub
 
         Private Function Names() As List(Of String)
-            Dim list = cn.Rows("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY rowid").Select(Function(r) CStr(r(0))).ToList()
+            Dim list = cn.Rows("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite\_%' ESCAPE '\'").Select(Function(r) CStr(r(0))).ToList()
             list.AddRange(cn.Pending.Keys)
+            list.Sort(StringComparer.OrdinalIgnoreCase)   ' in name order, as Jet lists them
             Return list
         End Function
 
