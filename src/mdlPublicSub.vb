@@ -174,7 +174,7 @@ ErrHundler:
 
         Call gsSetHourGlassCursor()
         With ConditionForm
-            .ShowDialog()
+            .Show()
             .Text = cp
             .Message.Text = st
             ' fBorderCase is true, so the gauge really shows 0%.
