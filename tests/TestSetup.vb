@@ -17,6 +17,24 @@ Friend Module TestSetup
     End Function
 
     ''' <summary>
+    ''' Texts of the message boxes shown so far; each is answered with its first button (OK, Yes), as a user
+    ''' pressing Enter would.
+    ''' </summary>
+    Friend ReadOnly Messages As New List(Of String)
+    Private ReadOnly mvAnswer As New Threading.Timer(AddressOf AnswerMessageBoxes, Nothing, 300, 300)
+
+    Private Sub AnswerMessageBoxes(ByVal state As Object)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If f.GetType().Name.Contains("MessageBox") AndAlso f.IsHandleCreated Then
+                f.BeginInvoke(Sub()
+                                  Messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                  f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
+                              End Sub)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Calls a form's own Private handler or routine, as its controls' events would.
     ''' </summary>
     Friend Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
