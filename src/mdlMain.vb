@@ -63,6 +63,7 @@ Module mdlMain
         gvBackPathK2 = gvDataPath
         gvMVEDirPath = gvProgPath & "\MVE\"
         IO.Directory.CreateDirectory(gvWorkPath)
+        IO.Directory.CreateDirectory(gvDataPath)
 
         For i = 0 To 11
             gvFuncKeyCode(i) = Keys.F1 + i

@@ -11,7 +11,6 @@ Friend Module TestSetup
         gsReadDataPath()
         gsReadBackPath()
         gsMakeFileWork()
-        Directory.CreateDirectory(gvDataPath.Replace("\", "/"))
         gfCreateDataBase(1)
         Return d
     End Function
