@@ -31,13 +31,14 @@ Public Class CommandTests
         CallPrivate(w, name & "_Click", w, EventArgs.Empty)
     End Sub
 
-    ''' <summary>An object of kind t with every string set, added on top.</summary>
+    ''' <summary>Adds c on top, its unset strings "" as they come back from the tables.</summary>
     Private Function Add(ByVal c As ControlType) As Short
         Dim i As Short = gvControlCnt
+        Dim o As Object = c
         For Each fi As Reflection.FieldInfo In GetType(ControlType).GetFields()
-            If fi.FieldType Is GetType(String) AndAlso fi.GetValue(c) Is Nothing Then fi.SetValueDirect(__makeref(c), "")
+            If fi.FieldType Is GetType(String) AndAlso fi.GetValue(o) Is Nothing Then fi.SetValue(o, "")
         Next
-        gvControl(i) = c
+        gvControl(i) = o
         gvObjectOrder(i) = i
         gvControlCnt += 1
         Return i
@@ -76,6 +77,11 @@ Public Class CommandTests
                                               d.DataGridView1.CurrentCell = d.DataGridView1.Rows(1).Cells(0)
                                               CallPrivate(d, "SelectUser")
                                           End Sub)
+    End Sub
+
+    ''' <summary>Answers the save prompt (wndSyuryoSelect) with its button.</summary>
+    Private Sub Answer(ByVal button As String)
+        OnDialog(GetType(wndSyuryoSelect), Sub(f) CType(f.Controls.Find(button, True)(0), Button).PerformClick())
     End Sub
 
     ''' <summary>An .mve file chosen with DenpyoWindow's 読込, as its file dialog hands it back.</summary>
@@ -150,7 +156,7 @@ Public Class CommandTests
 
         Menu("ToolStripMenuItem_Clear")
         Assert.Equal(0, CInt(gvControlCnt))
-        Menu("ToolStripMenuItem_New")
+        Answer("btnSyuryo")
         PickFromList("見本")
         Menu("ToolStripMenuItem_Read")
 
@@ -194,9 +200,7 @@ Public Class CommandTests
     Public Sub Delete_RemovesThatLabelOnly()
         AddEveryKind()
         Dim other As String = Save("残す.mve")
-        Menu("ToolStripMenuItem_SaveN_Dummy".Replace("_Dummy", "").Replace("ToolStripMenuItem_SaveN", "ToolStripMenuItem_Clear"))
-        SetF("mv新規登録", True)
-        SetF("mvDenpyoNo", CallPrivate(w, "GetDenpyoNo"))
+        CallPrivate(w, "ClearData")
         Add(New ControlType With {.Meisyo = "線", .t = 2, .x1 = 8})
         Dim no As String = Save("消す.mve")
 
@@ -217,7 +221,7 @@ Public Class CommandTests
         Dim answer As Func(Of String, Boolean) = Function(button)
                                                       gvControl(0).Text = button
                                                       SetF("mv内容変更", True)
-                                                      OnDialog(GetType(wndSyuryoSelect), Sub(f) CType(f.Controls.Find(button, True)(0), Button).PerformClick())
+                                                      Answer(button)
                                                       Return CallPrivate(w, "Rtn保存確認")
                                                   End Function
 
@@ -228,13 +232,14 @@ Public Class CommandTests
 
         ' Only the first answer saved.
         Menu("ToolStripMenuItem_Clear")
+        Answer("btnSyuryo")
         PickFromList("確認")
         Menu("ToolStripMenuItem_Read")
         Assert.Equal("btnHozon", gvControl(0).Text)
 
         ' Cancel keeps the editor open when it closes.
         SetF("mv内容変更", True)
-        OnDialog(GetType(wndSyuryoSelect), Sub(f) CType(f.Controls.Find("btnCancel", True)(0), Button).PerformClick())
+        Answer("btnCancel")
         w.Close()
         Assert.False(w.IsDisposed)
         Assert.False(gvApriEnd)
@@ -242,9 +247,9 @@ Public Class CommandTests
 
     <Fact>
     Public Sub ContextMenu_CopyPasteDeleteAndOrder()
-        Dim c As Object = F("mvCurControl")
-        Dim list As Short() = c.IndexList
         Dim pick = Sub(ByVal idx() As Short)
+                       Dim c As Object = F("mvCurControl")
+                       Dim list As Short() = c.IndexList
                        For k As Integer = 0 To 999
                            list(k) = If(k < idx.Length, idx(k), -1S)
                        Next
