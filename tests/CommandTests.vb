@@ -129,7 +129,7 @@ Public Class CommandTests
             .Kaiten = 4, .Text = "QRデータ", .TextType = 1, .Retsusu = 2, .QRSize = 4, .QRErrLevel = w.cmbQRErrLevel.SelectedIndex})
         Add(New ControlType With {.Meisyo = "画像", .t = 6, .x0 = 8, .y0 = 200, .x1 = 32, .y1 = 212, .w = 16, .h = 8, .waku_x0 = 8, .waku_y0 = 200, .waku_x1 = 32, .waku_y1 = 212,
             .Kaiten = 1, .GazouPath = "/nonexistent/gazou.png", .GazouImage = img, .BaiWIdx = 4, .BaiW = Arr("mv倍率ValG", 4), .BaiH = Arr("mv倍率ValG", 4)})
-        gvObjectOrder = New Short(999) {5, 3, 1, 0, 2, 4}
+        Array.Copy(New Short() {5, 3, 1, 0, 2, 4}, gvObjectOrder, 6)
     End Sub
 
     Private Sub AssertSameObjects(ByVal before() As ControlType)
