@@ -229,6 +229,10 @@ gtrapEnd:
 
         Call btnSetControlClick(0)
 
+        ' PictureBox1's MouseMove reads mvCanvas, so it exists before the first screen chooses the
+        ' label.
+        Call Rtn再描画()
+
     End Sub
 
     Private Sub SetPrinterLabel()
