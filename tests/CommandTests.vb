@@ -34,7 +34,7 @@ Public Class CommandTests
     ''' <summary>Adds c on top, its unset strings "" as they come back from the tables.</summary>
     Private Function Add(ByVal c As ControlType) As Short
         Dim i As Short = gvControlCnt
-        Dim o As Object = c
+        Dim o As ValueType = c
         For Each fi As Reflection.FieldInfo In GetType(ControlType).GetFields()
             If fi.FieldType Is GetType(String) AndAlso fi.GetValue(o) Is Nothing Then fi.SetValue(o, "")
         Next
@@ -218,17 +218,17 @@ Public Class CommandTests
     Public Sub SavePrompt_SaveDiscardCancel()
         Add(New ControlType With {.Meisyo = "文字", .t = 1, .Text = "前"})
         Dim no As String = Save("確認.mve")
-        Dim answer As Func(Of String, Boolean) = Function(button)
+        Dim prompt As Func(Of String, Boolean) = Function(button)
                                                       gvControl(0).Text = button
                                                       SetF("mv内容変更", True)
                                                       Answer(button)
                                                       Return CallPrivate(w, "Rtn保存確認")
                                                   End Function
 
-        Assert.True(answer("btnHozon"))
+        Assert.True(prompt("btnHozon"))
         Assert.False(F("mv内容変更"))
-        Assert.True(answer("btnSyuryo"))
-        Assert.False(answer("btnCancel"))
+        Assert.True(prompt("btnSyuryo"))
+        Assert.False(prompt("btnCancel"))
 
         ' Only the first answer saved.
         Menu("ToolStripMenuItem_Clear")
@@ -248,8 +248,8 @@ Public Class CommandTests
     <Fact>
     Public Sub ContextMenu_CopyPasteDeleteAndOrder()
         Dim pick = Sub(ByVal idx() As Short)
-                       Dim c As Object = F("mvCurControl")
-                       Dim list As Short() = c.IndexList
+                       Dim c As ValueType = F("mvCurControl")
+                       Dim list As Short() = c.GetType().GetField("IndexList").GetValue(c)
                        For k As Integer = 0 To 999
                            list(k) = If(k < idx.Length, idx(k), -1S)
                        Next
