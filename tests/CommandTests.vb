@@ -51,10 +51,12 @@ Public Class CommandTests
         Return F("mvDenpyoNo")
     End Function
 
-    ''' <summary>Runs act once DenpyoWindow (or wndSyuryoSelect) is on screen.</summary>
+    ''' <summary>Runs act once a form of type t is on screen.</summary>
     Private Sub OnDialog(ByVal t As Type, ByVal act As Action(Of Form))
         Dim tm As New Timer With {.Interval = 200}
         AddHandler tm.Tick, Sub()
+                                ' A message box on top (an empty list) is answered first.
+                                If Application.OpenForms.Cast(Of Form).Any(Function(m) m.GetType().Name.Contains("MessageBox")) Then Exit Sub
                                 For Each f As Form In Application.OpenForms
                                     If f.GetType() Is t AndAlso f.Visible Then
                                         tm.Stop()
