@@ -397,7 +397,7 @@ gtrapEnd:
         mvFormShow = True
 
         ' 初期画面: 新規作成 or 登録済みラベルを選択. Cancelling either way comes back here;
-        ' closing it without a choice leaves the editor with an empty label.
+        ' closing it without a choice leaves the editor as Load set it.
         Do
             wndSyokai.ShowDialog()
             wndSyokai.Dispose()
@@ -410,7 +410,6 @@ gtrapEnd:
                 Case "OLD"
                     If Rtnラベル選択() Then Exit Do
                 Case Else
-                    Call Setキャンバス()
                     Exit Do
             End Select
         Loop

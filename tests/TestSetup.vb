@@ -30,7 +30,7 @@ Friend Module TestSetup
                                   f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
                               End Sub)
             End If
-            ' EditWindow's first screen is closed without a choice: the editor opens with an empty label.
+            ' EditWindow's first screen is closed without a choice: the editor stays as its Load set it.
             If TypeOf f Is wndSyokai AndAlso f.IsHandleCreated Then f.BeginInvoke(Sub() f.Close())
         Next
     End Sub
