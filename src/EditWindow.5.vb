@@ -170,17 +170,9 @@ Partial Public Class EditWindow
     End Sub
 
     Private Sub chkKetakugiri_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKetakugiri.CheckedChanged
-        ' An Index of -1 means no current item, so the handler returns before indexing gvControl.
-        If mvCurControl.Index = -1 Then Exit Sub
-        If gvControl(mvCurControl.Index).t = 1 Then '固定文字
-            mv内容変更 = True
-            ' The item's current x0 and y0 are passed, rounded by CInt, so the text is rebuilt in
-            ' place with the new digit grouping.
-            Call Set文字情報(mvCurControl.Index, CInt(gvControl(mvCurControl.Index).x0), CInt(gvControl(mvCurControl.Index).y0), -1)
-            ' Saving happens after Set文字情報, so the history holds the updated text.
-            Call SaveControlRireki()
-            Call Rtn再描画()
-        End If
+        If Not pf選択中(1) Then Exit Sub
+        gvControl(mvCurControl.Index).Ketakugiri = chkKetakugiri.Checked
+        Call ps項目変更()
     End Sub
 
 #Region "プロパティ"
@@ -199,7 +191,8 @@ Partial Public Class EditWindow
     End Function
 
     ''' <summary>
-    ''' 選択中の項目の変更を反映する: 文字は Set文字情報 で作り直し、他は SetDrugwaku で枠を直して再描画。
+    ''' 選択中の項目の変更を反映する: 文字は Set文字情報 で測り直し、バーコード・QR は記号から大きさを決め、
+    ''' SetDrugwaku で枠を直して再描画。
     ''' rireki False (入力欄の TextChanged) では履歴を Leave まで待つ。
     ''' </summary>
     Private Sub ps項目変更(Optional ByVal rireki As Boolean = True)
@@ -208,9 +201,10 @@ Partial Public Class EditWindow
         mv内容変更 = True
         If gvControl(i).t = 1 Then
             Call Set文字情報(i, CInt(gvControl(i).x0), CInt(gvControl(i).y0), -1)
-        Else
-            Call SetDrugwaku()
+        ElseIf gvControl(i).t = 4 Or gvControl(i).t = 5 Then
+            Call Setコードサイズ(i)
         End If
+        Call SetDrugwaku()
         If rireki Then
             Call SaveControlRireki()
         Else
@@ -323,7 +317,7 @@ Partial Public Class EditWindow
     Private Sub BarCodeH_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BarCodeH.TextChanged
         If mvChangeEvent = False Then Exit Sub
         Call gsCheckLength(999, 0)
-        If gfVal(BarCodeH.Text) = 0 Or Not pf選択中(4) Then Exit Sub
+        If Not pf選択中(4) Then Exit Sub
         gvControl(mvCurControl.Index).h = gfVal(BarCodeH.Text)
         Call ps項目変更(False)
     End Sub
@@ -400,7 +394,15 @@ Partial Public Class EditWindow
 
     Private Sub cmbKaiten_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbKaitenFont.SelectedIndexChanged, cmbKaitenBC.SelectedIndexChanged, cmbKaitenQR.SelectedIndexChanged, cmbKaitenGazou.SelectedIndexChanged
         If Not pf選択中(If(sender Is cmbKaitenFont, 1, If(sender Is cmbKaitenBC, 4, If(sender Is cmbKaitenQR, 5, 6)))) Then Exit Sub
-        gvControl(mvCurControl.Index).Kaiten = sender.SelectedIndex + 1
+        With gvControl(mvCurControl.Index)
+            ' 画像は (x0,y0)-(x1,y1) に回して描くので、横向き・縦向きが変わるときは幅と高さを入れ替える
+            If .t = 6 And .Kaiten Mod 2 <> (sender.SelectedIndex + 1) Mod 2 Then
+                Dim haba As Single = .x1 - .x0
+                .x1 = .x0 + (.y1 - .y0)
+                .y1 = .y0 + haba
+            End If
+            .Kaiten = sender.SelectedIndex + 1
+        End With
         Call ps項目変更()
     End Sub
 
@@ -454,6 +456,8 @@ Partial Public Class EditWindow
             Call RtnCSV列選択()
         End If
         Call ps項目変更()
+        ' 日付・CSV の見本の文字をパネルにも出す
+        Call SetControlSettei(t, mvCurControl.Index)
     End Sub
 
     Private Sub optMojiT_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -568,12 +572,12 @@ Partial Public Class EditWindow
     Private Sub cmbGazouBai_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbGazouBai.SelectedIndexChanged
         If Not pf選択中(6) Then Exit Sub
         With gvControl(mvCurControl.Index)
-            ' 元の大きさ (w, h) の倍率で右下を決める
+            ' 元の大きさ (w, h、90°・270°では入れ替え) の倍率で右下を決める
             .BaiWIdx = cmbGazouBai.SelectedIndex
             .BaiW = mv倍率ValG(cmbGazouBai.SelectedIndex)
             .BaiH = .BaiW
-            .x1 = .x0 + .w * .BaiW
-            .y1 = .y0 + .h * .BaiH
+            .x1 = .x0 + If(.Kaiten Mod 2 = 0, .h, .w) * .BaiW
+            .y1 = .y0 + If(.Kaiten Mod 2 = 0, .w, .h) * .BaiH
         End With
         Call ps項目変更()
     End Sub
