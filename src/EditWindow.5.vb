@@ -191,19 +191,14 @@ Partial Public Class EditWindow
     End Function
 
     ''' <summary>
-    ''' 選択中の項目の変更を反映する: 文字は Set文字情報 で測り直し、バーコード・QR は記号から大きさを決め、
-    ''' SetDrugwaku で枠を直して再描画。
+    ''' 選択中の項目の変更を反映する: 文字は Set文字情報 で測り直し、SetDrugwaku で枠 (バーコード・QR は記号の大きさも) を直して再描画。
     ''' rireki False (入力欄の TextChanged) では履歴を Leave まで待つ。
     ''' </summary>
     Private Sub ps項目変更(Optional ByVal rireki As Boolean = True)
         Dim i As Short = mvCurControl.Index
 
         mv内容変更 = True
-        If gvControl(i).t = 1 Then
-            Call Set文字情報(i, CInt(gvControl(i).x0), CInt(gvControl(i).y0), -1)
-        ElseIf gvControl(i).t = 4 Or gvControl(i).t = 5 Then
-            Call Setコードサイズ(i)
-        End If
+        If gvControl(i).t = 1 Then Call Set文字情報(i, CInt(gvControl(i).x0), CInt(gvControl(i).y0), -1)
         Call SetDrugwaku()
         If rireki Then
             Call SaveControlRireki()

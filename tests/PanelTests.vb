@@ -5,35 +5,79 @@
 Public Class PanelTests
     Private ReadOnly w As EditWindow
 
+    ''' <summary>The editor on a 50 × 30 mm label: the first screen (wndSyokai) is closed without a choice.</summary>
     Public Sub New()
         NewProgramFolder()
+        With gvLabelInfo
+            .LabelWidthmm = 50
+            .LabelHeightmm = 30
+            .LabelWidthpix = 400
+            .LabelHeightpix = 240
+            .LabelWidthpixB = 800
+            .LabelHeightpixB = 480
+            .LabelpixL = 200
+            .LabelpixT = 120
+        End With
         w = New EditWindow()
+        ' the pointer stays off the form, as the canvas is made only when the first screen closes
+        Cursor.Position = New Point(0, 1020)
+        OnDialog(Of wndSyokai)(Sub(f) f.Close())
         w.Show()
-        Application.DoEvents()
+        For k As Integer = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+        CallPrivate(w, "Rtn再描画")
+    End Sub
+
+    ''' <summary>Does act to the next dialog of type T once it is shown (a timer keeps running in its modal loop).</summary>
+    Private Sub OnDialog(Of T As Form)(ByVal act As Action(Of T))
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If TypeOf f Is T Then
+                                        tm.Stop()
+                                        act(f)
+                                        Exit Sub
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
     End Sub
 
     ''' <summary>An object of kind t as the canvas makes it (Kaiten 1), added on top.</summary>
     Private Function Add(ByVal t As Short, ByVal x0 As Single, ByVal y0 As Single, ByVal x1 As Single, ByVal y1 As Single, Optional ByVal cw As Single = 0, Optional ByVal ch As Single = 0) As Short
         Dim i As Short = gvControlCnt
-        gvControl(i) = New ControlType With {.Meisyo = "T" & i, .t = t, .x0 = x0, .y0 = y0, .x1 = x1, .y1 = y1, .w = cw, .h = ch, .Kaiten = 1, .Text = "ABC", .BarCodeText = "123"}
+        gvControl(i) = New ControlType With {.Meisyo = "T" & i, .t = t, .x0 = x0, .y0 = y0, .x1 = x1, .y1 = y1, .w = cw, .h = ch, .Kaiten = 1, .Text = "ABC", .BarCodeText = "123", .barcodefont = ""}
         gvObjectOrder(i) = i
         gvControlCnt += 1
         Return i
     End Function
 
-    ''' <summary>Selects the objects (the first is the current one) and shows it in its panel, as a click does.</summary>
+    ''' <summary>Selects the objects (the first is the current one; none: no selection) and shows it in its panel, as a click does.</summary>
     Private Sub Pick(ParamArray idx() As Short)
-        Dim f As Reflection.FieldInfo = GetType(EditWindow).GetField("mvCurControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim c As Object = f.GetValue(w)
-        Dim list As Short() = c.IndexList
-        For k As Integer = 0 To 999
-            list(k) = If(k < idx.Length, idx(k), -1S)
-        Next
-        c.GetType().GetField("Index").SetValue(c, If(idx.Length = 0, -1S, idx(0)))
-        f.SetValue(w, c)
+        CallPrivate(w, "ps選択", If(idx.Length = 0, -1S, idx(0)))
+        Dim list As Short() = GetType(EditWindow).GetField("mvCurControl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w).IndexList
+        idx.CopyTo(list, 0)
         CallPrivate(w, "SetDrugwaku")
-        If idx.Length > 0 Then CallPrivate(w, "SetControlSettei", gvControl(idx(0)).t, idx(0))
+        CallPrivate(w, "SetControlSettei", If(idx.Length = 0, 0S, gvControl(idx(0)).t), If(idx.Length = 0, -1S, idx(0)))
     End Sub
+
+    ''' <summary>A text as the inline editor makes it, from the text panel's defaults.</summary>
+    Private Function AddText(ByVal x As Integer, ByVal y As Integer) As Short
+        w.txtNyuryoku.Text = "ABC"
+        CallPrivate(w, "Set文字情報", CShort(gvControlCnt), x, y, 0S)
+        Return gvControlCnt - 1
+    End Function
+
+    ''' <summary>What the canvas shows now.</summary>
+    Private Function Drawn() As String
+        Dim b As Bitmap = GetType(EditWindow).GetField("mvCanvas", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w)
+        Using ms As New MemoryStream()
+            b.Save(ms, Imaging.ImageFormat.Png)
+            Return Convert.ToBase64String(ms.ToArray())
+        End Using
+    End Function
 
     ''' <summary>A user's click on a check box: it toggles and raises Click.</summary>
     Private Sub Click(ByVal c As CheckBox)
@@ -47,29 +91,16 @@ Public Class PanelTests
         box.Text = s
     End Sub
 
-    ''' <summary>Answers the next date or time dialog with its format button k (or -1: F12 中止) once it is shown.</summary>
-    Private Sub Answer(ByVal k As Integer)
-        Dim tm As New Timer With {.Interval = 200}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If TypeOf f Is wndDateType Or TypeOf f Is wndTimeType Then
-                                        tm.Stop()
-                                        CType(f.Controls.Find(If(k = -1, "_FunctionKey_0", "btnType_" & k), True)(0), Button).PerformClick()
-                                        Exit Sub
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
-    End Sub
-
     <Fact>
     Public Sub TextPanel_StoresFontRotationStylesAndLength()
-        Dim i As Short = Add(1, 100, 100, 0, 0)
+        Dim i As Short = AddText(100, 100)
         Pick(i)
+        Dim before As String = Drawn()
         w.cmbFontBaiW.SelectedIndex = 1
         w.cmbKaitenFont.SelectedIndex = 1
         Click(w.chkFontStyle_0)
         w.chkOrikaesi.Checked = True
+        Dim steps As Short = gvControlRirekiCnt
         Input(w.txtMojisu, "12")
         Input(w.txtMoji, "ラベル")
 
@@ -81,23 +112,26 @@ Public Class PanelTests
         Assert.Equal("ラベル", gvControl(i).Text)
         ' Kaiten 2 lies the text on its side: the frame takes h across and w down
         Assert.Equal(gvControl(i).x0 + gvControl(i).h, gvControl(i).waku_x1)
+        Assert.NotEqual(before, Drawn())
+        ' an entry box's edit is one undo step, kept when the box is left
+        Assert.Equal(steps + 1, gvControlRirekiCnt)
     End Sub
 
     <Fact>
     Public Sub TextPanel_RefusesWhatTheCodeChecks()
-        Dim i As Short = Add(1, 100, 100, 0, 0)
+        Dim i As Short = AddText(100, 100)
         Dim b As Short = Add(4, 300, 100, 0, 0, 120, 10)
         Pick(i)
         Input(w.txtMojisu, "12")
         w.txtMojisu.Text = "12a"
-        Input(w.txtMoji, "")
-        Pick(b)
-        w.cmbKaitenFont.SelectedIndex = 2
-
         Assert.Equal("12", w.txtMojisu.Text)
         Assert.Equal(12, gvControl(i).Mojisu)
+        Input(w.txtMoji, "")
         Assert.Equal("ABC", gvControl(i).Text)
+
         ' a text control leaves a barcode alone
+        Pick(b)
+        w.cmbKaitenFont.SelectedIndex = 2
         Assert.Equal(1, gvControl(b).Kaiten)
     End Sub
 
@@ -106,6 +140,7 @@ Public Class PanelTests
         Dim l As Short = Add(2, 100, 100, 180, 160)
         Dim r As Short = Add(3, 200, 200, 300, 260)
         Pick(l)
+        Dim before As String = Drawn()
         Input(w.txtNagasa, "25")
         w.cmbSenhaba.SelectedIndex = 2
         Pick(r)
@@ -118,6 +153,7 @@ Public Class PanelTests
         Assert.Equal(2, gvControl(l).WidthIdx)
         Assert.Equal(1, gvControl(r).FillPatternIdx)
         Assert.Equal(1, gvControl(r).FillPattern)
+        Assert.NotEqual(before, Drawn())
     End Sub
 
     <Fact>
@@ -136,6 +172,7 @@ Public Class PanelTests
     Public Sub BarcodePanel_StoresDataHeightAndRotation()
         Dim b As Short = Add(4, 100, 100, 0, 0, 120, 10)
         Pick(b)
+        Dim before As String = Drawn()
         Input(w.txtBarCode, "4901234567894")
         Input(w.BarCodeH, "15")
         w.cmbKaitenBC.SelectedIndex = 1
@@ -145,36 +182,45 @@ Public Class PanelTests
         Assert.Equal(2, gvControl(b).Kaiten)
         ' the height is in mm: 15 mm is 120 dots, across once turned
         Assert.Equal(100 + 120.0!, gvControl(b).waku_x1)
+        Assert.NotEqual(before, Drawn())
     End Sub
 
     <Fact>
     Public Sub QRPanel_StoresDataAndRotation()
         Dim q As Short = Add(5, 100, 100, 0, 0, 80, 80)
         Pick(q)
+        Dim before As String = Drawn()
         Input(w.txtQR, "https://example.jp")
         Input(w.txtQR, "")
         w.cmbKaitenQR.SelectedIndex = 2
 
         Assert.Equal("https://example.jp", gvControl(q).Text)
         Assert.Equal(3, gvControl(q).Kaiten)
+        Assert.NotEqual(before, Drawn())
     End Sub
 
     <Fact>
-    Public Sub ImagePanel_StoresRotation()
+    Public Sub ImagePanel_RotationKeepsTheImageShape()
         Dim g As Short = Add(6, 100, 100, 200, 150, 100, 50)
+        gvControl(g).GazouImage = New Bitmap(100, 50)
+        Graphics.FromImage(gvControl(g).GazouImage).Clear(Color.Black)
         Pick(g)
+        Dim before As String = Drawn()
         w.cmbKaitenGazou.SelectedIndex = 3
 
         Assert.Equal(4, gvControl(g).Kaiten)
+        Assert.Equal(150.0!, gvControl(g).x1)
+        Assert.Equal(200.0!, gvControl(g).y1)
+        Assert.NotEqual(before, Drawn())
     End Sub
 
     <Fact>
     Public Sub DateAndTimeText_FollowTheChosenFormatAndDays()
-        Dim i As Short = Add(1, 100, 100, 0, 0)
+        Dim i As Short = AddText(100, 100)
         Pick(i)
         gv日付時間Type.nissu = 1
         gv日付時間Type.nissufugou = 1
-        Answer(1)
+        OnDialog(Of wndDateType)(Sub(f) f.btnType_1.PerformClick())
         w.optMojiT_2.Checked = True
 
         Assert.Equal(2, gvControl(i).TextType)
@@ -183,7 +229,7 @@ Public Class PanelTests
 
         gv日付時間Type.nissu = 23
         gv日付時間Type.nissufugou = 0
-        Answer(0)
+        OnDialog(Of wndTimeType)(Sub(f) f.btnType_0.PerformClick())
         w.optMojiT_3.Checked = True
         ' hours wrap at 24 and never carry into the date
         Assert.Equal(3, gvControl(i).TextType)
@@ -192,9 +238,9 @@ Public Class PanelTests
 
     <Fact>
     Public Sub DateText_CancelGoesBackToTheObjectsKind()
-        Dim i As Short = Add(1, 100, 100, 0, 0)
+        Dim i As Short = AddText(100, 100)
         Pick(i)
-        Answer(-1)
+        OnDialog(Of wndDateType)(Sub(f) f._FunctionKey_0.PerformClick())
         w.optMojiT_2.Checked = True
 
         Assert.Equal(0, gvControl(i).TextType)
@@ -204,28 +250,29 @@ Public Class PanelTests
 
     <Fact>
     Public Sub Alignment_MovesTheSelectionToItsEdgeOrCentre()
-        Dim t As Short = Add(1, 100, 100, 0, 0, 40, 20)
+        Dim t As Short = AddText(100, 100)
         Dim l As Short = Add(2, 300, 200, 340, 120)
-        Dim b As Short = Add(4, 200, 400, 0, 0, 120, 10)
+        Dim b As Short = Add(4, 200, 400, 0, 0, 0, 10)
         ' nothing selected: nothing moves, nothing fails
         Pick()
         CallPrivate(w, "btnTateCenter_Click", w, EventArgs.Empty)
         CallPrivate(w, "btnTateBottom_Click", w, EventArgs.Empty)
+        Assert.Equal(200.0!, gvControl(l).y0)
+
         Pick(t, l, b)
         CallPrivate(w, "btnTateBottom_Click", w, EventArgs.Empty)
-        ' the lowest bottom is the barcode's: 400 + 10 mm × 8; a line's bottom is its lower end
-        Assert.Equal(480.0!, gvControl(t).y0 + 20)
+        ' the lowest bottom is the barcode's, 400 + 10 mm × 8; a line's bottom is its lower end
+        Assert.InRange(gvControl(t).y0 + gvControl(t).h, 479.5!, 480.5!)
         Assert.Equal(480.0!, gvControl(l).y0)
         Assert.Equal(400.0!, gvControl(l).y1)
-
         CallPrivate(w, "btnYokoLeft_Click", w, EventArgs.Empty)
         Assert.Equal(100.0!, gvControl(l).x0)
         Assert.Equal(100.0!, gvControl(b).x0)
         CallPrivate(w, "btnTateTop_Click", w, EventArgs.Empty)
         Assert.Equal(400.0!, gvControl(t).y0)
-        ' centres 120, 120 and 160 average 133 (whole dots)
+        ' centres meet, to the whole dot
         CallPrivate(w, "btnYokoCenter_Click", w, EventArgs.Empty)
-        Assert.Equal(113.0!, gvControl(t).x0)
-        Assert.Equal(73.0!, gvControl(b).x0)
+        Assert.InRange(gvControl(b).x0 + gvControl(b).w / 2 - (gvControl(l).x0 + 20), -1, 1)
+        Assert.InRange(gvControl(t).x0 + gvControl(t).w / 2 - (gvControl(l).x0 + 20), -1, 1)
     End Sub
 End Class
