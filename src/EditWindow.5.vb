@@ -88,11 +88,14 @@ Partial Public Class EditWindow
 #End Region
 
     ''' <summary>
-    ''' 選択中の項目 (IndexList) を揃える。yoko True で横 (x)、False で縦 (y)。pos 0 = 左・上端、1 = 中央、2 = 右・下端。
+    ''' 整列ボタン: 選択中の項目 (IndexList) を左・横中央・右 (btnYoko*)、上・縦中央・下 (btnTate*) に揃える。
     ''' 各項目の外形は SetDrugwaku の枠 (文字・QR は Kaiten 2/4 で w と h が入れ替わり、バーコードの h は mm で 8 倍、直線は両端)。
     ''' 中央は各項目の中点の平均、端は一番外側の項目の端。位置は整数に丸め、全体で一つの履歴にする。
     ''' </summary>
-    Private Sub ps整列(ByVal yoko As Boolean, ByVal pos As Short)
+    Private Sub btn整列_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnYokoLeft.Click, btnYokoCenter.Click, btnYokoRight.Click, btnTateTop.Click, btnTateCenter.Click, btnTateBottom.Click
+        Dim k As Integer = Array.IndexOf(New Object() {btnYokoLeft, btnYokoCenter, btnYokoRight, btnTateTop, btnTateCenter, btnTateBottom}, sender)
+        Dim yoko As Boolean = k < 3
+        Dim pos As Short = k Mod 3
         Dim i As Short
         Dim cnt As Short = 0
         Dim target As Integer = 0
@@ -136,30 +139,6 @@ Partial Public Class EditWindow
         Call SetDrugwaku()
         Call SaveControlRireki()
         Call Rtn再描画()
-    End Sub
-
-    Private Sub btnYokoLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnYokoLeft.Click
-        Call ps整列(True, 0)
-    End Sub
-
-    Private Sub btnYokoCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnYokoCenter.Click
-        Call ps整列(True, 1)
-    End Sub
-
-    Private Sub btnYokoRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnYokoRight.Click
-        Call ps整列(True, 2)
-    End Sub
-
-    Private Sub btnTateTop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTateTop.Click
-        Call ps整列(False, 0)
-    End Sub
-
-    Private Sub btnTateCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTateCenter.Click
-        Call ps整列(False, 1)
-    End Sub
-
-    Private Sub btnTateBottom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTateBottom.Click
-        Call ps整列(False, 2)
     End Sub
 
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick

@@ -21,17 +21,21 @@ Public Class PanelTests
         w = New EditWindow()
         ' the pointer stays off the form, as the canvas is made only when the first screen closes
         Cursor.Position = New Point(0, 1020)
-        OnDialog(Of wndSyokai)(Sub(f) f.Close())
+        Dim first As Timer = OnDialog(Of wndSyokai)(Sub(f) f.Close())
         w.Show()
-        For k As Integer = 1 To 20
+        ' Shown opens the first screen from Timer1 (mvFormShow then True); wait for it, a second at most
+        Dim shown As Reflection.FieldInfo = GetType(EditWindow).GetField("mvFormShow", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For k As Integer = 1 To 50
             Application.DoEvents()
+            If shown.GetValue(w) Then Exit For
             Threading.Thread.Sleep(20)
         Next
+        first.Stop()
         CallPrivate(w, "Rtn再描画")
     End Sub
 
     ''' <summary>Does act to the next dialog of type T once it is shown (a timer keeps running in its modal loop).</summary>
-    Private Sub OnDialog(Of T As Form)(ByVal act As Action(Of T))
+    Private Function OnDialog(Of T As Form)(ByVal act As Action(Of T)) As Timer
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
@@ -43,7 +47,8 @@ Public Class PanelTests
                                 Next
                             End Sub
         tm.Start()
-    End Sub
+        Return tm
+    End Function
 
     ''' <summary>An object of kind t as the canvas makes it (Kaiten 1), added on top.</summary>
     Private Function Add(ByVal t As Short, ByVal x0 As Single, ByVal y0 As Single, ByVal x1 As Single, ByVal y1 As Single, Optional ByVal cw As Single = 0, Optional ByVal ch As Single = 0) As Short
@@ -79,8 +84,8 @@ Public Class PanelTests
         End Using
     End Function
 
-    ''' <summary>A user's click on a check box: it toggles and raises Click.</summary>
-    Private Sub Click(ByVal c As CheckBox)
+    ''' <summary>A user's click on a control (a check box toggles first).</summary>
+    Private Sub Click(ByVal c As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
@@ -169,31 +174,24 @@ Public Class PanelTests
     End Sub
 
     <Fact>
-    Public Sub BarcodePanel_StoresDataHeightAndRotation()
+    Public Sub BarcodeAndQRPanels_StoreDataHeightAndRotation()
         Dim b As Short = Add(4, 100, 100, 0, 0, 120, 10)
+        Dim q As Short = Add(5, 300, 100, 0, 0, 80, 80)
         Pick(b)
         Dim before As String = Drawn()
         Input(w.txtBarCode, "4901234567894")
         Input(w.BarCodeH, "15")
         w.cmbKaitenBC.SelectedIndex = 1
+        Pick(q)
+        Input(w.txtQR, "https://example.jp")
+        Input(w.txtQR, "")
+        w.cmbKaitenQR.SelectedIndex = 2
 
         Assert.Equal("4901234567894", gvControl(b).BarCodeText)
         Assert.Equal(15.0!, gvControl(b).h)
         Assert.Equal(2, gvControl(b).Kaiten)
         ' the height is in mm: 15 mm is 120 dots, across once turned
         Assert.Equal(100 + 120.0!, gvControl(b).waku_x1)
-        Assert.NotEqual(before, Drawn())
-    End Sub
-
-    <Fact>
-    Public Sub QRPanel_StoresDataAndRotation()
-        Dim q As Short = Add(5, 100, 100, 0, 0, 80, 80)
-        Pick(q)
-        Dim before As String = Drawn()
-        Input(w.txtQR, "https://example.jp")
-        Input(w.txtQR, "")
-        w.cmbKaitenQR.SelectedIndex = 2
-
         Assert.Equal("https://example.jp", gvControl(q).Text)
         Assert.Equal(3, gvControl(q).Kaiten)
         Assert.NotEqual(before, Drawn())
@@ -255,23 +253,23 @@ Public Class PanelTests
         Dim b As Short = Add(4, 200, 400, 0, 0, 0, 10)
         ' nothing selected: nothing moves, nothing fails
         Pick()
-        CallPrivate(w, "btnTateCenter_Click", w, EventArgs.Empty)
-        CallPrivate(w, "btnTateBottom_Click", w, EventArgs.Empty)
+        Click(w.btnTateCenter)
+        Click(w.btnTateBottom)
         Assert.Equal(200.0!, gvControl(l).y0)
 
         Pick(t, l, b)
-        CallPrivate(w, "btnTateBottom_Click", w, EventArgs.Empty)
+        Click(w.btnTateBottom)
         ' the lowest bottom is the barcode's, 400 + 10 mm × 8; a line's bottom is its lower end
         Assert.InRange(gvControl(t).y0 + gvControl(t).h, 479.5!, 480.5!)
         Assert.Equal(480.0!, gvControl(l).y0)
         Assert.Equal(400.0!, gvControl(l).y1)
-        CallPrivate(w, "btnYokoLeft_Click", w, EventArgs.Empty)
+        Click(w.btnYokoLeft)
         Assert.Equal(100.0!, gvControl(l).x0)
         Assert.Equal(100.0!, gvControl(b).x0)
-        CallPrivate(w, "btnTateTop_Click", w, EventArgs.Empty)
+        Click(w.btnTateTop)
         Assert.Equal(400.0!, gvControl(t).y0)
         ' centres meet, to the whole dot
-        CallPrivate(w, "btnYokoCenter_Click", w, EventArgs.Empty)
+        Click(w.btnYokoCenter)
         Assert.InRange(gvControl(b).x0 + gvControl(b).w / 2 - (gvControl(l).x0 + 20), -1, 1)
         Assert.InRange(gvControl(t).x0 + gvControl(t).w / 2 - (gvControl(l).x0 + 20), -1, 1)
     End Sub
