@@ -179,7 +179,7 @@ DBFileCopyErr:
             End If
             .Close()
         End With
-        rs = Nothing
+        rs = New Recordset
 
         ' The work table serves as a sort buffer for the folder names found below.
         Rtn = "DELETE FROM W_ファイル名"
