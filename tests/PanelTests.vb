@@ -3,6 +3,7 @@
 ''' the selected object then holds.
 ''' </summary>
 Public Class PanelTests
+    Implements IDisposable
     Private ReadOnly w As EditWindow
 
     ''' <summary>The editor on a 50 × 30 mm label: the first screen (wndSyokai) is closed without a choice.</summary>
@@ -32,6 +33,11 @@ Public Class PanelTests
         Next
         first.Stop()
         CallPrivate(w, "Rtn再描画")
+    End Sub
+
+    ''' <summary>The editor goes without closing (closing asks to save and ends the program).</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        w.Dispose()
     End Sub
 
     ''' <summary>Does act to the next dialog of type T once it is shown (a timer keeps running in its modal loop).</summary>
