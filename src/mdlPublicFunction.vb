@@ -4706,7 +4706,7 @@ ErrorHandler:
     Public Function Modules10(ByVal v As String) As String
 
         ' Digits are weighted 3 and 1 alternately from the right, and the check digit is 10 minus
-        ' the last digit of the sum: '12' gives 2×3 + 1 = 7, check 3, result '123'. v must hold
+        ' the last digit of the sum (0 when that digit is 0): '12' gives 2×3 + 1 = 7, check 3, result '123'. v must hold
         ' digits only.
         Dim vs As String
         Dim i As Int16
@@ -4732,7 +4732,7 @@ ErrorHandler:
 
         '一の位をとり、10から減じる
         j = gfRight(CStr(sum), 1)
-        q = CStr(10 - j)
+        q = CStr((10 - j) Mod 10)
 
         '求めたデータをチェックデジットとして付加する
         Modules10 = v & q

@@ -130,14 +130,22 @@ Public Class CanvasTests
     End Sub
 
     <Fact>
-    Public Sub BarcodeClickedIsReadableWithItsCheckDigit()
+    Public Sub BarcodesClickedAreReadableWithTheirCheckDigits()
         Tool(4)
-        Mouse("Down", Pt(440, 400))
-        Mouse("Up", Pt(440, 400))
+        Mouse("Down", Pt(440, 300))
+        Mouse("Up", Pt(440, 300))
+        ' JAN: a sum ending in 0 gives the check digit 0
+        Tool(4)
+        f.cmbBarCodeSyurui.SelectedIndex = 2
+        f.txtBarCode.Text = "490000000003"
+        Mouse("Down", Pt(440, 500))
+        Mouse("Up", Pt(440, 500))
 
         Assert.Equal(4S, gvControl(0).t)
         Assert.Equal(gvControl(0).x0 + gvControl(0).w, gvControl(0).waku_x1)
-        Assert.Contains(gfChangeチェックデジット("12345678", 100), Decode())
+        Dim read As String() = Decode()
+        Assert.Contains("12345678-", read)
+        Assert.Contains("4900000000030", read)
     End Sub
 
     <Fact>
