@@ -1614,8 +1614,10 @@ Partial Public Class EditWindow
         If txtNyuryoku.Text = "" Then Exit Sub
 
         If i = -1 Then
+            ' 作ったら (線・四角などと同じく) 選択に戻る
             Call Set文字情報(gvControlCnt, mvDrugX0, mvDrugY0, 0)
             i = mvCurControl.Index
+            If mvType <> 0 Then Call btnSetControlClick(0)
         Else
             gvControl(i).Text = txtNyuryoku.Text
             Call Set文字情報(i, CInt(gvControl(i).x0), CInt(gvControl(i).y0), -1)
