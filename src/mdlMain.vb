@@ -79,6 +79,7 @@ Module mdlMain
         gvifCmbBox(3) = JAVA_POS_POSPRINTER_PORT_USB
         gvifCmbBox(4) = JAVA_POS_POSPRINTER_PORT_SERIAL
         gvHostName = Environment.MachineName
+        gv曜日 = {"日", "月", "火", "水", "木", "金", "土"}
 
         Call gsSetLabelInfoSelect(0, 108, 51)
         Call gsSetLabelInfoSelect(1, 92, 60)
