@@ -556,6 +556,7 @@ Partial Public Class EditWindow
 
             s = If(c.t = 4, c.BarCodeText, c.Text)
             If csvRow >= 0 And c.TextType = 1 Then s = gvCSVData(c.Retsusu - 1, csvRow)
+            If c.t = 1 And c.TextType >= 2 Then s = pf日付時間(c)
 
             Select Case c.t
                 Case 1
@@ -683,6 +684,7 @@ Partial Public Class EditWindow
         Dim k As Short
 
         If s Is Nothing Then s = ""
+        If c.Propo Then s = pf記号半角(s)
         If c.Ketakugiri Then
             ' gfGet改行桁区切り は最後の行にも改行を付ける
             s = gfGet改行桁区切り(s)

@@ -405,12 +405,36 @@ Partial Public Class EditWindow
         Call ps項目変更()
     End Sub
 
+    ''' <summary>
+    ''' 特殊記号 (settei.kigou、wndKigou で変える)。Nothing なら次に使うときに読む。
+    ''' </summary>
+    Private mv記号 As String
+
+    ''' <summary>
+    ''' 特殊記号半角 (Propo) の文字: s の中の特殊記号を半角にする (半角のない記号はそのまま)。
+    ''' </summary>
+    Private Function pf記号半角(ByVal s As String) As String
+        Dim rs As ADODB.Recordset
+
+        If mv記号 Is Nothing Then
+            rs = New ADODB.Recordset
+            rs.Open("SELECT * FROM settei", gvConnectM)
+            mv記号 = If(rs.EOF, "", rs.Fields("kigou").Value & "")
+            rs.Close()
+        End If
+        For Each ch As Char In mv記号
+            s = s.Replace(ch.ToString(), StrConv(ch, VbStrConv.Narrow))
+        Next
+        Return s
+    End Function
+
     Private Sub btnKigou_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnKigou.Click
         Dim i As Short
 
         If ReadData() = False Then Exit Sub
         wndKigou.ShowDialog()
         wndKigou.Dispose()
+        mv記号 = Nothing
         ' 特殊記号を半角にする文字は記号が変わると大きさも変わる
         For i = 0 To gvControlCnt - 1
             If gvControl(i).t = 1 And gvControl(i).Propo Then Call Set文字情報(i, CInt(gvControl(i).x0), CInt(gvControl(i).y0), -1)

@@ -147,6 +147,27 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub SpecialSymbols_AreDrawnHalfWidthAsTheSymbolSettingSays()
+        Dim i As Short = AddText(100, 100)
+        Pick(i)
+        Input(w.txtMoji, "ＡＢ（１）")
+        Dim full As Single = gvControl(i).w
+        w.chkPropo.Checked = True
+        Dim half As Single = gvControl(i).w
+        ' the symbols become ＡＢ: the brackets are drawn full width again, the letters half
+        OnDialog(Of wndKigou)(Sub(f)
+                                  f.kigou.Text = "ＡＢ"
+                                  f._FunctionKey_0.PerformClick()
+                              End Sub)
+        w.btnKigou.PerformClick()
+
+        Assert.True(gvControl(i).Propo)
+        Assert.True(half < full)
+        Assert.NotEqual(half, gvControl(i).w)
+        Assert.True(gvControl(i).w < full)
+    End Sub
+
+    <Fact>
     Public Sub LineAndBoxPanel_LengthMovesTheEndWidthAndFill()
         Dim l As Short = Add(2, 100, 100, 180, 160)
         Dim r As Short = Add(3, 200, 200, 300, 260)
