@@ -154,9 +154,9 @@ Public Class PanelTests
         Dim full As Single = gvControl(i).w
         w.chkPropo.Checked = True
         Dim half As Single = gvControl(i).w
-        ' the symbols become ＡＢ: the brackets are drawn full width again, the letters half
+        ' the symbols become ＡＢ１: the brackets are drawn full width again, the letters and digit half
         OnDialog(Of wndKigou)(Sub(f)
-                                  f.kigou.Text = "ＡＢ"
+                                  f.kigou.Text = "ＡＢ１"
                                   f._FunctionKey_0.PerformClick()
                               End Sub)
         w.btnKigou.PerformClick()
