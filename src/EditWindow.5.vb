@@ -148,9 +148,13 @@ Partial Public Class EditWindow
         Call setsize_txtNyuryoku(txtNyuryoku.Text)
     End Sub
 
-    Private Sub chkKetakugiri_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKetakugiri.CheckedChanged
+    Private Sub chkMoji_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKetakugiri.CheckedChanged, chkOrikaesi.CheckedChanged, chkPropo.CheckedChanged
         If Not pf選択中(1) Then Exit Sub
-        gvControl(mvCurControl.Index).Ketakugiri = chkKetakugiri.Checked
+        With gvControl(mvCurControl.Index)
+            If sender Is chkKetakugiri Then .Ketakugiri = sender.Checked
+            If sender Is chkOrikaesi Then .Orikaesi = sender.Checked
+            If sender Is chkPropo Then .Propo = sender.Checked
+        End With
         Call ps項目変更()
     End Sub
 
@@ -248,18 +252,24 @@ Partial Public Class EditWindow
         If mvChangeEvent Then mv内容変更 = True
     End Sub
 
-    Private Sub txtMoji_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtMoji.TextChanged
-        ' 空の文字は項目にしない (元の文字のまま)
-        If txtMoji.Text = "" Or Not pf選択中(1) Then Exit Sub
-        gvControl(mvCurControl.Index).Text = txtMoji.Text
-        Call ps項目変更(False)
-    End Sub
-
-    Private Sub txtMojisu_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtMojisu.TextChanged
+    ''' <summary>
+    ''' 入力欄の文字を、その種類の選択中の項目に入れる。数の欄は gsCheckLength で確かめ、空の文字・データは入れない (元のまま)。
+    ''' 履歴は欄を離れるときに一つ残す。
+    ''' </summary>
+    Private Sub txtPanel_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtMoji.TextChanged, txtMojisu.TextChanged, txtBarCode.TextChanged, BarCodeH.TextChanged, txtQR.TextChanged
         If mvChangeEvent = False Then Exit Sub
-        Call gsCheckLength(999, 0)
-        If Not pf選択中(1) Then Exit Sub
-        gvControl(mvCurControl.Index).Mojisu = gfVal(txtMojisu.Text)
+        If sender Is txtMojisu Or sender Is BarCodeH Then Call gsCheckLength(999, 0)
+        If mvCurControl.Index = -1 Then Exit Sub
+        With gvControl(mvCurControl.Index)
+            Select Case True
+                Case sender Is txtMoji And .t = 1 And sender.Text <> "" : .Text = sender.Text
+                Case sender Is txtMojisu And .t = 1 : .Mojisu = gfVal(sender.Text)
+                Case sender Is txtBarCode And .t = 4 And sender.Text <> "" : .BarCodeText = sender.Text
+                Case sender Is BarCodeH And .t = 4 : .h = gfVal(sender.Text)
+                Case sender Is txtQR And .t = 5 And sender.Text <> "" : .Text = sender.Text
+                Case Else : Exit Sub
+            End Select
+        End With
         Call ps項目変更(False)
     End Sub
 
@@ -279,26 +289,6 @@ Partial Public Class EditWindow
             .x1 = .x0 + (.x1 - .x0) * n * gcMilliToPix / d
             .y1 = .y0 + (.y1 - .y0) * n * gcMilliToPix / d
         End With
-        Call ps項目変更(False)
-    End Sub
-
-    Private Sub txtBarCode_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtBarCode.TextChanged
-        If txtBarCode.Text = "" Or Not pf選択中(4) Then Exit Sub
-        gvControl(mvCurControl.Index).BarCodeText = txtBarCode.Text
-        Call ps項目変更(False)
-    End Sub
-
-    Private Sub BarCodeH_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BarCodeH.TextChanged
-        If mvChangeEvent = False Then Exit Sub
-        Call gsCheckLength(999, 0)
-        If Not pf選択中(4) Then Exit Sub
-        gvControl(mvCurControl.Index).h = gfVal(BarCodeH.Text)
-        Call ps項目変更(False)
-    End Sub
-
-    Private Sub txtQR_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtQR.TextChanged
-        If txtQR.Text = "" Or Not pf選択中(5) Then Exit Sub
-        gvControl(mvCurControl.Index).Text = txtQR.Text
         Call ps項目変更(False)
     End Sub
 
@@ -346,23 +336,29 @@ Partial Public Class EditWindow
         Call ps項目変更()
     End Sub
 
-    Private Sub cmbFontBaiW_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbFontBaiW.SelectedIndexChanged
-        If Not pf選択中(1) Then Exit Sub
-        gvControl(mvCurControl.Index).BaiWIdx = cmbFontBaiW.SelectedIndex
-        gvControl(mvCurControl.Index).BaiW = mv倍率Val(cmbFontBaiW.SelectedIndex)
-        Call ps項目変更()
-    End Sub
+    ''' <summary>
+    ''' パネルのコンボ (選んだ添字と、値の配列があればその値) を、その種類の選択中の項目に入れる。
+    ''' </summary>
+    Private Sub cmbPanel_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbFontBaiW.SelectedIndexChanged, cmbFontBaiH.SelectedIndexChanged, cmbKaigyoryo.SelectedIndexChanged, cmbSenhaba.SelectedIndexChanged, cmbFillPattern.SelectedIndexChanged, cmbBarCodeSyurui.SelectedIndexChanged, cmbBarCodeHaba.SelectedIndexChanged, cmbShowBCMoji.SelectedIndexChanged, cmbBarCodeFont.SelectedIndexChanged, cmbQRCodeSize.SelectedIndexChanged, cmbQRErrLevel.SelectedIndexChanged, cmbQRCodeFont.SelectedIndexChanged
+        Dim k As Short = sender.SelectedIndex
 
-    Private Sub cmbFontBaiH_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbFontBaiH.SelectedIndexChanged
-        If Not pf選択中(1) Then Exit Sub
-        gvControl(mvCurControl.Index).BaiHIdx = cmbFontBaiH.SelectedIndex
-        gvControl(mvCurControl.Index).BaiH = mv倍率Val(cmbFontBaiH.SelectedIndex)
-        Call ps項目変更()
-    End Sub
-
-    Private Sub cmbKaigyoryo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbKaigyoryo.SelectedIndexChanged
-        If Not pf選択中(1) Then Exit Sub
-        gvControl(mvCurControl.Index).Kaigyoryo = cmbKaigyoryo.SelectedIndex
+        If mvChangeEvent = False Or mvCurControl.Index = -1 Or k = -1 Then Exit Sub
+        With gvControl(mvCurControl.Index)
+            Select Case True
+                Case sender Is cmbFontBaiW And .t = 1 : .BaiWIdx = k : .BaiW = mv倍率Val(k)
+                Case sender Is cmbFontBaiH And .t = 1 : .BaiHIdx = k : .BaiH = mv倍率Val(k)
+                Case sender Is cmbKaigyoryo And .t = 1 : .Kaigyoryo = k
+                Case sender Is cmbSenhaba And (.t = 2 Or .t = 3) : .WidthIdx = k : .Width = mv線幅(k)
+                Case sender Is cmbFillPattern And .t = 3 : .FillPatternIdx = k : .FillPattern = mv塗りつぶし(k)
+                Case sender Is cmbBarCodeSyurui And .t = 4 : .BarCodeSyuruiValIdx = k : .BarCodeSyuruiVal = mvBarCodeSyuruiVal(k)
+                Case sender Is cmbBarCodeHaba And .t = 4 : .BarCodeHaba = k
+                Case sender Is cmbShowBCMoji And .t = 4 : .ShowBCMoji = k
+                Case sender Is cmbQRCodeSize And .t = 5 : .QRSize = mvQRSize(k)
+                Case sender Is cmbQRErrLevel And .t = 5 : .QRErrLevel = k
+                Case (sender Is cmbBarCodeFont And .t = 4) Or (sender Is cmbQRCodeFont And .t = 5) : .barcodefont = sender.Text
+                Case Else : Exit Sub
+            End Select
+        End With
         Call ps項目変更()
     End Sub
 
@@ -390,18 +386,6 @@ Partial Public Class EditWindow
                 Case 3 : .FontHanten = sender.Checked
             End Select
         End With
-        Call ps項目変更()
-    End Sub
-
-    Private Sub chkOrikaesi_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkOrikaesi.CheckedChanged
-        If Not pf選択中(1) Then Exit Sub
-        gvControl(mvCurControl.Index).Orikaesi = chkOrikaesi.Checked
-        Call ps項目変更()
-    End Sub
-
-    Private Sub chkPropo_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkPropo.CheckedChanged
-        If Not pf選択中(1) Then Exit Sub
-        gvControl(mvCurControl.Index).Propo = chkPropo.Checked
         Call ps項目変更()
     End Sub
 
@@ -504,20 +488,6 @@ Partial Public Class EditWindow
         Call psデータ種類(sender, 5, mvCSVNoQ)
     End Sub
 
-    Private Sub cmbSenhaba_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbSenhaba.SelectedIndexChanged
-        If Not pf選択中(2, 3) Then Exit Sub
-        gvControl(mvCurControl.Index).WidthIdx = cmbSenhaba.SelectedIndex
-        gvControl(mvCurControl.Index).Width = mv線幅(cmbSenhaba.SelectedIndex)
-        Call ps項目変更()
-    End Sub
-
-    Private Sub cmbFillPattern_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbFillPattern.SelectedIndexChanged
-        If Not pf選択中(3) Then Exit Sub
-        gvControl(mvCurControl.Index).FillPatternIdx = cmbFillPattern.SelectedIndex
-        gvControl(mvCurControl.Index).FillPattern = mv塗りつぶし(cmbFillPattern.SelectedIndex)
-        Call ps項目変更()
-    End Sub
-
     Private Sub chkSuihei_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkSuihei.CheckedChanged
         If Not pf選択中(2) Then Exit Sub
         With gvControl(mvCurControl.Index)
@@ -527,43 +497,6 @@ Partial Public Class EditWindow
             If .Suihei And Math.Abs(.x1 - .x0) < Math.Abs(.y1 - .y0) Then .x1 = .x0
         End With
         Call Get直線長さ()
-        Call ps項目変更()
-    End Sub
-
-    Private Sub cmbBarCodeSyurui_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbBarCodeSyurui.SelectedIndexChanged
-        If Not pf選択中(4) Then Exit Sub
-        gvControl(mvCurControl.Index).BarCodeSyuruiValIdx = cmbBarCodeSyurui.SelectedIndex
-        gvControl(mvCurControl.Index).BarCodeSyuruiVal = mvBarCodeSyuruiVal(cmbBarCodeSyurui.SelectedIndex)
-        Call ps項目変更()
-    End Sub
-
-    Private Sub cmbBarCodeHaba_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbBarCodeHaba.SelectedIndexChanged
-        If Not pf選択中(4) Then Exit Sub
-        gvControl(mvCurControl.Index).BarCodeHaba = cmbBarCodeHaba.SelectedIndex
-        Call ps項目変更()
-    End Sub
-
-    Private Sub cmbShowBCMoji_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbShowBCMoji.SelectedIndexChanged
-        If Not pf選択中(4) Then Exit Sub
-        gvControl(mvCurControl.Index).ShowBCMoji = cmbShowBCMoji.SelectedIndex
-        Call ps項目変更()
-    End Sub
-
-    Private Sub cmbCodeFont_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbBarCodeFont.SelectedIndexChanged, cmbQRCodeFont.SelectedIndexChanged
-        If Not pf選択中(If(sender Is cmbBarCodeFont, 4, 5)) Then Exit Sub
-        gvControl(mvCurControl.Index).barcodefont = sender.Text
-        Call ps項目変更()
-    End Sub
-
-    Private Sub cmbQRCodeSize_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbQRCodeSize.SelectedIndexChanged
-        If Not pf選択中(5) Then Exit Sub
-        gvControl(mvCurControl.Index).QRSize = mvQRSize(cmbQRCodeSize.SelectedIndex)
-        Call ps項目変更()
-    End Sub
-
-    Private Sub cmbQRErrLevel_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbQRErrLevel.SelectedIndexChanged
-        If Not pf選択中(5) Then Exit Sub
-        gvControl(mvCurControl.Index).QRErrLevel = cmbQRErrLevel.SelectedIndex
         Call ps項目変更()
     End Sub
 
