@@ -14,6 +14,7 @@ Public Class FirstRunTests
         gsMakeFileWork()
         Assert.NotEqual(15, CInt(gfFileCheck()))
 
+        Dim shown As Integer = Messages.Count
         gvBiginActive = True
         Using f As New DBaseDirectory
             f.Show()
@@ -25,6 +26,7 @@ Public Class FirstRunTests
         End Using
 
         Assert.False(gvApriEnd)
+        Assert.Equal(shown + 3, Messages.Count)
         Assert.Equal(chosen & "\", gvDataPath)
         Assert.Equal(15, CInt(gfFileCheck()))
         gsReadDataPath()
