@@ -43,7 +43,6 @@ Namespace ADODB
     End Enum
 
     Public Enum CommandTypeEnum
-        adCmdText = 1
         adCmdStoredProc = 4
     End Enum
 
@@ -1006,12 +1005,11 @@ Namespace ADODB
     Public Class Command
         Public Property ActiveConnection As Object
         Public Property CommandText As String = ""
-        Public Property CommandType As CommandTypeEnum = CommandTypeEnum.adCmdText
         Public ReadOnly Property Parameters As New Parameters()
 
         Public Function CreateParameter(Optional Name As String = "", Optional Type As DataTypeEnum = 0, Optional Direction As ParameterDirectionEnum = ParameterDirectionEnum.adParamInput,
                                         Optional Size As Integer = 0, Optional Value As Object = Nothing) As Parameter
-            Return New Parameter With {.Name = Name, .Type = Type, .Direction = Direction, .Size = Size, .Value = Value}
+            Return New Parameter With {.Type = Type, .Size = Size, .Value = Value}
         End Function
 
         ''' <summary>Runs CommandText with the parameters bound to its ? marks in order.</summary>
@@ -1036,9 +1034,7 @@ Namespace ADODB
     End Class
 
     Public Class Parameter
-        Public Property Name As String
         Public Property Type As DataTypeEnum
-        Public Property Direction As ParameterDirectionEnum
         Public Property Size As Integer
         Public Property Value As Object
     End Class
@@ -1052,13 +1048,9 @@ Namespace ADODB
 
         Default Public ReadOnly Property Item(Index As Object) As [Property]
             Get
-                If TypeOf Index Is String Then
-                    For Each p In items
-                        If String.Equals(p.Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return p
-                    Next
-                ElseIf CInt(Index) >= 0 AndAlso CInt(Index) < items.Count Then
-                    Return items(CInt(Index))
-                End If
+                For Each p In items
+                    If String.Equals(p.Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return p
+                Next
                 Throw Fail(adErrItemNotFound, "Item cannot be found in the collection: " & CStr(Index))
             End Get
         End Property

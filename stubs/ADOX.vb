@@ -255,15 +255,9 @@ Namespace ADOX
             End Get
         End Property
 
-        ''' <summary>Adds a column at the end (a name with type and size, or a Column).</summary>
+        ''' <summary>Adds a column at the end, by name with type and size.</summary>
         Public Sub Append(Item As Object, Optional Type As DataTypeEnum = DataTypeEnum.adVarWChar, Optional DefinedSize As Integer = 0)
-            Dim c = TryCast(Item, Column)
-            If c Is Nothing Then
-                c = New Column()
-                c.Name = CStr(Item)
-                c.Type = Type
-                c.DefinedSize = DefinedSize
-            End If
+            Dim c As New Column(CStr(Item), Type, DefinedSize)
             If owner Is Nothing Then
                 List.Add(c)
                 Return
@@ -296,10 +290,13 @@ Namespace ADOX
     Public Class Column
         Private ReadOnly owner As Table
         Private nm As String
-        Private typ As DataTypeEnum = DataTypeEnum.adVarWChar
-        Private size As Integer
+        Private ReadOnly typ As DataTypeEnum
+        Private ReadOnly size As Integer
 
-        Public Sub New()
+        Friend Sub New(name As String, type As DataTypeEnum, size As Integer)
+            nm = name
+            typ = type
+            Me.size = size
         End Sub
 
         Friend Sub New(owner As Table, name As String)
@@ -334,24 +331,11 @@ Namespace ADOX
             End Set
         End Property
 
-        Public Property Type As DataTypeEnum
-            Get
-                If owner IsNot Nothing Then Return CType(AdoType(SqlType), DataTypeEnum)
-                Return typ
-            End Get
-            Set(value As DataTypeEnum)
-                typ = value
-            End Set
-        End Property
-
-        Public Property DefinedSize As Integer
+        Public ReadOnly Property DefinedSize As Integer
             Get
                 If owner IsNot Nothing Then Return ADODB.AdoCore.DefinedSize(SqlType)
                 Return size
             End Get
-            Set(value As Integer)
-                size = value
-            End Set
         End Property
 
         ''' <summary>"Default" is the column's DEFAULT (setting it rebuilds the table); any other property is only kept.</summary>
@@ -459,20 +443,13 @@ Namespace ADOX
             Me.owner = owner
         End Sub
 
-        Public Sub Append(Item As Object, Optional Type As Object = Nothing, Optional Column As Object = Nothing,
-                          Optional RelatedTable As Object = Nothing, Optional RelatedColumn As Object = Nothing)
-            Dim k = TryCast(Item, Key)
+        Public Sub Append(Item As Object, Optional Type As Object = Nothing, Optional Column As Object = Nothing)
+            Dim k = CType(Item, Key)
             Dim names As New List(Of String)
-            Dim keyName As String
-            If k IsNot Nothing Then
-                keyName = k.Name
-                For Each c In k.Columns.List
-                    names.Add(c.Name)
-                Next
-            Else
-                keyName = CStr(Item)
-            End If
-            If TypeOf Column Is String Then names.Add(CStr(Column))
+            Dim keyName As String = k.Name
+            For Each c In k.Columns.List
+                names.Add(c.Name)
+            Next
             Dim d = owner.Def()
             d.PkName = keyName
             d.PkCols.Clear()
@@ -496,7 +473,7 @@ Namespace ADOX
                 If d.PkCols.Count = 0 OrElse Not (TypeOf Index Is String AndAlso String.Equals(CStr(Index), d.PkName, StringComparison.OrdinalIgnoreCase) OrElse Not TypeOf Index Is String AndAlso CInt(Index) = 0) Then
                     Throw Fail(adErrItemNotFound, "Item cannot be found in the collection: " & CStr(Index))
                 End If
-                Dim k As New Key With {.Name = If(d.PkName, "PrimaryKey"), .RelatedTable = ""}
+                Dim k As New Key With {.Name = If(d.PkName, "PrimaryKey")}
                 For Each p In d.PkCols
                     k.Columns.Append(p)
                 Next

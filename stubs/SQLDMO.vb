@@ -6,7 +6,7 @@ Namespace SQLDMO
 
     <ProgId("SQLDMO.SQLServer")>
     Public Class SQLServer
-        Public Sub Start(ByVal startMode As Boolean, Optional ByVal server As String = "", Optional ByVal login As String = "", Optional ByVal password As String = "")
+        Public Sub Start(ByVal startMode As Boolean, ByVal server As String, ByVal login As String, ByVal password As String)
         End Sub
     End Class
 End Namespace

@@ -9,12 +9,12 @@ Namespace Scripting
     Public Class FileSystemObject
 
         ' source may end in a wildcard ("<folder>\*.*"); destination is a folder ending in "\".
-        Public Sub CopyFile(ByVal source As String, ByVal destination As String, Optional ByVal overWriteFiles As Boolean = True)
+        Public Sub CopyFile(ByVal source As String, ByVal destination As String)
             source = source.Replace("\", "/")
             destination = destination.Replace("\", "/")
             Dim folder As String = Path.GetDirectoryName(source)
             For Each f As String In Directory.GetFiles(folder, Path.GetFileName(source))
-                File.Copy(f, Path.Combine(destination, Path.GetFileName(f)), overWriteFiles)
+                File.Copy(f, Path.Combine(destination, Path.GetFileName(f)), True)
             Next
         End Sub
 
@@ -22,7 +22,7 @@ Namespace Scripting
             Return Directory.Exists(folderSpec.Replace("\", "/"))
         End Function
 
-        Public Sub DeleteFolder(ByVal folderSpec As String, Optional ByVal force As Boolean = False)
+        Public Sub DeleteFolder(ByVal folderSpec As String, ByVal force As Boolean)
             Directory.Delete(folderSpec.Replace("\", "/"), True)
         End Sub
     End Class

@@ -16,28 +16,23 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 #Region "Format"
 
         ''' <summary>
-        ''' Formats like VB6's Format: date styles (yyyy, mm = month unless it follows h, hh 24-hour
-        ''' unless AM/PM is given, nn, ss, w = weekday 1..7 from FirstDayOfWeek, ww, q, y, d…dddd,
-        ''' "/" and ":" as the culture's separators), numeric styles (0 # , . % E and sections) on
-        ''' numbers and numeric strings, and with no style the plain text of the value.
+        ''' Formats like VB6's Format for the styles the program uses: date styles (yyyy, mm = month
+        ''' unless it follows hh, then minutes, dd, hh 24-hour, ss, w = weekday 1..7 from Sunday),
+        ''' numeric styles (0 # , .) on numbers and numeric strings, and with no style the plain text
+        ''' of the value.
         ''' </summary>
-        Public Function Format(ByVal Expression As Object, Optional ByVal Style As String = "",
-                               Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
-                               Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As String
+        Public Function Format(ByVal Expression As Object, Optional ByVal Style As String = "") As String
             If Expression Is Nothing OrElse TypeOf Expression Is DBNull Then Return ""
             If Style Is Nothing Then Style = ""
 
             If Style = "" Then Return CStr(Expression)
 
-            If IsDateStyle(Style) Then
+            If Style.IndexOfAny("yYmMdDhHsSwW".ToCharArray()) >= 0 Then
                 Dim d As Date
-                If TryGetDate(Expression, d) Then Return FormatDate(d, Style, DayOfWeek, WeekOfYear)
+                If TryGetDate(Expression, d) Then Return FormatDate(d, Style)
                 Return CStr(Expression)
             End If
 
-            If TypeOf Expression Is Date Then
-                Return CDate(Expression).ToOADate().ToString(Style, Globalization.CultureInfo.CurrentCulture)
-            End If
             If TypeOf Expression Is String AndAlso CStr(Expression).Trim() = "" Then Return CStr(Expression)
             If Not IsNumeric(Expression) Then Return CStr(Expression)
             Dim dec As Decimal
@@ -47,28 +42,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
                 Return CDbl(Expression).ToString(Style, Globalization.CultureInfo.CurrentCulture)
             End Try
             Return dec.ToString(Style, Globalization.CultureInfo.CurrentCulture)
-        End Function
-
-        ' A style is a date style when it holds a date or time letter outside quotes and escapes.
-        Private Function IsDateStyle(ByVal style As String) As Boolean
-            Dim i As Integer = 0
-            Do While i < style.Length
-                Dim c As Char = style(i)
-                If c = """"c Then
-                    Dim j As Integer = style.IndexOf(""""c, i + 1)
-                    If j < 0 Then Return False
-                    i = j + 1
-                    Continue Do
-                End If
-                If c = "\"c Then
-                    i += 2
-                    Continue Do
-                End If
-                If "yYmMdDhHnNsSwWqQ".IndexOf(c) >= 0 Then Return True
-                If c = "0"c OrElse c = "#"c Then Return False
-                i += 1
-            Loop
-            Return False
         End Function
 
         Private Function TryGetDate(ByVal value As Object, ByRef result As Date) As Boolean
@@ -103,138 +76,38 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             Return n
         End Function
 
-        Private Function FormatDate(ByVal d As Date, ByVal style As String, ByVal dow As FirstDayOfWeek,
-                                    ByVal woy As FirstWeekOfYear) As String
-            Dim ci As Globalization.CultureInfo = Globalization.CultureInfo.CurrentCulture
-            Dim dtf As Globalization.DateTimeFormatInfo = ci.DateTimeFormat
+        Private Function FormatDate(ByVal d As Date, ByVal style As String) As String
             Dim sb As New Global.System.Text.StringBuilder()
-            Dim twelveHour As Boolean = style.IndexOf("AM/PM", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
-                                        style.IndexOf("A/P", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
-                                        style.IndexOf("AMPM", StringComparison.OrdinalIgnoreCase) >= 0
             Dim lastWasHour As Boolean = False
             Dim i As Integer = 0
             Do While i < style.Length
                 Dim c As Char = style(i)
-                Dim lc As Char = Char.ToLowerInvariant(c)
-
-                If c = """"c Then
-                    Dim j As Integer = style.IndexOf(""""c, i + 1)
-                    If j < 0 Then j = style.Length
-                    sb.Append(style, i + 1, j - i - 1)
-                    i = j + 1
-                    Continue Do
-                End If
-                If c = "\"c Then
-                    If i + 1 < style.Length Then sb.Append(style(i + 1))
-                    i += 2
-                    Continue Do
-                End If
-                If c = "/"c Then
-                    sb.Append(dtf.DateSeparator)
-                    i += 1
-                    Continue Do
-                End If
-                If c = ":"c Then
-                    sb.Append(dtf.TimeSeparator)
-                    i += 1
-                    Continue Do
-                End If
-                If lc = "a"c Then
-                    If String.Compare(style, i, "AM/PM", 0, 5, StringComparison.OrdinalIgnoreCase) = 0 Then
-                        Dim s As String = If(d.Hour < 12, style.Substring(i, 2), style.Substring(i + 3, 2))
-                        sb.Append(s)
-                        i += 5
-                        Continue Do
-                    End If
-                    If String.Compare(style, i, "A/P", 0, 3, StringComparison.OrdinalIgnoreCase) = 0 Then
-                        sb.Append(If(d.Hour < 12, style(i), style(i + 2)))
-                        i += 3
-                        Continue Do
-                    End If
-                    If String.Compare(style, i, "AMPM", 0, 4, StringComparison.OrdinalIgnoreCase) = 0 Then
-                        sb.Append(If(d.Hour < 12, dtf.AMDesignator, dtf.PMDesignator))
-                        i += 4
-                        Continue Do
-                    End If
-                End If
-
-                Select Case lc
+                Dim n As Integer = 1
+                Select Case Char.ToLowerInvariant(c)
                     Case "y"c
-                        Dim n As Integer = RunLength(style, i)
-                        If n >= 4 Then
-                            n = 4
-                            sb.Append(d.Year.ToString("0000"))
-                        ElseIf n >= 2 Then
-                            n = 2
-                            sb.Append((d.Year Mod 100).ToString("00"))
-                        Else
-                            sb.Append(d.DayOfYear.ToString())
-                        End If
-                        i += n
-                        lastWasHour = False
+                        n = Math.Min(RunLength(style, i), 4)
+                        sb.Append(d.Year.ToString("0000"))
                     Case "m"c
-                        Dim n As Integer = Math.Min(RunLength(style, i), 4)
-                        If lastWasHour AndAlso n <= 2 Then
-                            sb.Append(If(n = 2, d.Minute.ToString("00"), d.Minute.ToString()))
-                        Else
-                            Select Case n
-                                Case 1 : sb.Append(d.Month.ToString())
-                                Case 2 : sb.Append(d.Month.ToString("00"))
-                                Case 3 : sb.Append(dtf.GetAbbreviatedMonthName(d.Month))
-                                Case Else : sb.Append(dtf.GetMonthName(d.Month))
-                            End Select
-                        End If
-                        i += n
-                        lastWasHour = False
+                        n = Math.Min(RunLength(style, i), 2)
+                        sb.Append(If(lastWasHour, d.Minute, d.Month).ToString("00"))
                     Case "d"c
-                        Dim n As Integer = Math.Min(RunLength(style, i), 6)
-                        Select Case n
-                            Case 1 : sb.Append(d.Day.ToString())
-                            Case 2 : sb.Append(d.Day.ToString("00"))
-                            Case 3 : sb.Append(dtf.GetAbbreviatedDayName(d.DayOfWeek))
-                            Case 4 : sb.Append(dtf.GetDayName(d.DayOfWeek))
-                            Case 5 : sb.Append(d.ToString(dtf.ShortDatePattern, ci))
-                            Case Else : sb.Append(d.ToString(dtf.LongDatePattern, ci))
-                        End Select
-                        i += n
-                        lastWasHour = False
+                        n = Math.Min(RunLength(style, i), 2)
+                        sb.Append(d.Day.ToString("00"))
                     Case "h"c
-                        Dim n As Integer = Math.Min(RunLength(style, i), 2)
-                        Dim h As Integer = d.Hour
-                        If twelveHour Then
-                            h = h Mod 12
-                            If h = 0 Then h = 12
-                        End If
-                        sb.Append(If(n = 2, h.ToString("00"), h.ToString()))
-                        i += n
-                        lastWasHour = True
-                    Case "n"c
-                        Dim n As Integer = Math.Min(RunLength(style, i), 2)
-                        sb.Append(If(n = 2, d.Minute.ToString("00"), d.Minute.ToString()))
-                        i += n
-                        lastWasHour = False
+                        n = Math.Min(RunLength(style, i), 2)
+                        sb.Append(d.Hour.ToString("00"))
                     Case "s"c
-                        Dim n As Integer = Math.Min(RunLength(style, i), 2)
-                        sb.Append(If(n = 2, d.Second.ToString("00"), d.Second.ToString()))
-                        i += n
-                        lastWasHour = False
+                        n = Math.Min(RunLength(style, i), 2)
+                        sb.Append(d.Second.ToString("00"))
                     Case "w"c
-                        Dim n As Integer = Math.Min(RunLength(style, i), 2)
-                        If n = 1 Then
-                            sb.Append(Weekday(d, dow).ToString())
-                        Else
-                            sb.Append(DatePart(DateInterval.WeekOfYear, d, dow, woy).ToString())
-                        End If
-                        i += n
-                        lastWasHour = False
-                    Case "q"c
-                        sb.Append(((d.Month - 1) \ 3 + 1).ToString())
-                        i += 1
-                        lastWasHour = False
+                        sb.Append(Weekday(d, FirstDayOfWeek.Sunday).ToString())
                     Case Else
                         sb.Append(c)
                         i += 1
+                        Continue Do
                 End Select
+                lastWasHour = Char.ToLowerInvariant(c) = "h"c
+                i += n
             Loop
             Return sb.ToString()
         End Function
@@ -367,11 +240,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             m_value = New String(ChrW(0), MaxChars)
         End Sub
 
-        Public Sub New(ByVal MaxChars As Integer, ByVal InitialValue As String)
-            Me.New(MaxChars)
-            Value = InitialValue
-        End Sub
-
         Public Property Value As String
             Get
                 Return m_value
@@ -385,10 +253,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
                 End If
             End Set
         End Property
-
-        Public Overrides Function ToString() As String
-            Return m_value
-        End Function
     End Class
 
     ''' <summary>
@@ -479,12 +343,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 
         Protected Overridable Sub OnChange(ByVal e As EventArgs)
             RaiseEvent Change(Me, e)
-        End Sub
-
-        ''' <summary>Reads the folders again.</summary>
-        Public Overrides Sub Refresh()
-            Fill()
-            MyBase.Refresh()
         End Sub
 
         Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
@@ -591,26 +449,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             End Set
         End Property
 
-        ''' <summary>The selected file name, or "" when none is selected.</summary>
-        <ComponentModel.Browsable(False),
-         ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden)>
-        Public Property FileName As String
-            Get
-                If SelectedIndex < 0 Then Return ""
-                Return CStr(Items(SelectedIndex))
-            End Get
-            Set(ByVal value As String)
-                Dim i As Integer = Items.IndexOf(value)
-                If i >= 0 Then SelectedIndex = i
-            End Set
-        End Property
-
-        ''' <summary>Reads the files again.</summary>
-        Public Overrides Sub Refresh()
-            Fill()
-            MyBase.Refresh()
-        End Sub
-
         Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
             MyBase.OnHandleCreated(e)
             If Items.Count = 0 Then Fill()
@@ -658,14 +496,10 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
     ''' </summary>
     Public MustInherit Class BaseControlArray(Of T As Control)
         Inherits ComponentModel.Component
-        Implements ComponentModel.ISupportInitialize, IEnumerable
+        Implements ComponentModel.ISupportInitialize
 
         Private ReadOnly m_items As New SortedDictionary(Of Short, T)
         Private ReadOnly m_indices As New Dictionary(Of T, Short)
-
-        Protected Sub New()
-            MyBase.New()
-        End Sub
 
         Protected Sub New(ByVal Container As ComponentModel.IContainer)
             MyBase.New()
@@ -679,22 +513,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
                 Throw New IndexOutOfRangeException("Control array element " & Index & " doesn't exist")
             End Get
         End Property
-
-        Public ReadOnly Property Count As Short
-            Get
-                Return CShort(m_items.Count)
-            End Get
-        End Property
-
-        Public Function LBound() As Short
-            If m_items.Count = 0 Then Return 0
-            Return m_items.Keys.First()
-        End Function
-
-        Public Function UBound() As Short
-            If m_items.Count = 0 Then Return -1
-            Return m_items.Keys.Last()
-        End Function
 
         ''' <summary>The element's index, or -1 when it is not in the array.</summary>
         Public Function GetIndex(ByVal o As T) As Short
@@ -713,18 +531,13 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
             HookUpControlEvents(o)
         End Sub
 
-        Public Function ResetIndex(ByVal o As T) As Boolean
+        Private Sub ResetIndex(ByVal o As T)
             Dim i As Short
-            If o Is Nothing OrElse Not m_indices.TryGetValue(o, i) Then Return False
+            If o Is Nothing OrElse Not m_indices.TryGetValue(o, i) Then Return
             UnhookControlEvents(o)
             m_indices.Remove(o)
             m_items.Remove(i)
-            Return True
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_items.Values.GetEnumerator()
-        End Function
+        End Sub
 
         Public Sub BeginInit() Implements ComponentModel.ISupportInitialize.BeginInit
         End Sub
@@ -732,8 +545,11 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Public Sub EndInit() Implements ComponentModel.ISupportInitialize.EndInit
         End Sub
 
-        Protected MustOverride Sub HookUpControlEvents(ByVal o As T)
-        Protected MustOverride Sub UnhookControlEvents(ByVal o As T)
+        Protected Overridable Sub HookUpControlEvents(ByVal o As T)
+        End Sub
+
+        Protected Overridable Sub UnhookControlEvents(ByVal o As T)
+        End Sub
     End Class
 
     ''' <summary>Button control array; Click comes with the element as sender.</summary>
@@ -741,10 +557,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Inherits BaseControlArray(Of Button)
 
         Public Event Click As EventHandler
-
-        Public Sub New()
-            MyBase.New()
-        End Sub
 
         Public Sub New(ByVal Container As ComponentModel.IContainer)
             MyBase.New(Container)
@@ -763,84 +575,32 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Sub
     End Class
 
-    ''' <summary>Label control array; Click comes with the element as sender.</summary>
+    ''' <summary>Label control array.</summary>
     Public Class LabelArray
         Inherits BaseControlArray(Of Label)
 
-        Public Event Click As EventHandler
-
-        Public Sub New()
-            MyBase.New()
-        End Sub
-
         Public Sub New(ByVal Container As ComponentModel.IContainer)
             MyBase.New(Container)
         End Sub
-
-        Private Sub OnElementClick(ByVal sender As Object, ByVal e As EventArgs)
-            RaiseEvent Click(sender, e)
-        End Sub
-
-        Protected Overrides Sub HookUpControlEvents(ByVal o As Label)
-            AddHandler o.Click, AddressOf OnElementClick
-        End Sub
-
-        Protected Overrides Sub UnhookControlEvents(ByVal o As Label)
-            RemoveHandler o.Click, AddressOf OnElementClick
-        End Sub
     End Class
 
-    ''' <summary>CheckBox control array; Click and CheckStateChanged come with the element as sender.</summary>
+    ''' <summary>CheckBox control array.</summary>
     Public Class CheckBoxArray
         Inherits BaseControlArray(Of CheckBox)
 
-        Public Event Click As EventHandler
-        Public Event CheckStateChanged As EventHandler
-
-        Public Sub New()
-            MyBase.New()
-        End Sub
-
         Public Sub New(ByVal Container As ComponentModel.IContainer)
             MyBase.New(Container)
-        End Sub
-
-        Private Sub OnElementClick(ByVal sender As Object, ByVal e As EventArgs)
-            RaiseEvent Click(sender, e)
-        End Sub
-
-        Private Sub OnElementCheckStateChanged(ByVal sender As Object, ByVal e As EventArgs)
-            RaiseEvent CheckStateChanged(sender, e)
-        End Sub
-
-        Protected Overrides Sub HookUpControlEvents(ByVal o As CheckBox)
-            AddHandler o.Click, AddressOf OnElementClick
-            AddHandler o.CheckStateChanged, AddressOf OnElementCheckStateChanged
-        End Sub
-
-        Protected Overrides Sub UnhookControlEvents(ByVal o As CheckBox)
-            RemoveHandler o.Click, AddressOf OnElementClick
-            RemoveHandler o.CheckStateChanged, AddressOf OnElementCheckStateChanged
         End Sub
     End Class
 
-    ''' <summary>RadioButton control array; Click and CheckedChanged come with the element as sender.</summary>
+    ''' <summary>RadioButton control array; CheckedChanged comes with the element as sender.</summary>
     Public Class RadioButtonArray
         Inherits BaseControlArray(Of RadioButton)
 
-        Public Event Click As EventHandler
         Public Event CheckedChanged As EventHandler
-
-        Public Sub New()
-            MyBase.New()
-        End Sub
 
         Public Sub New(ByVal Container As ComponentModel.IContainer)
             MyBase.New(Container)
-        End Sub
-
-        Private Sub OnElementClick(ByVal sender As Object, ByVal e As EventArgs)
-            RaiseEvent Click(sender, e)
         End Sub
 
         Private Sub OnElementCheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -848,12 +608,10 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         End Sub
 
         Protected Overrides Sub HookUpControlEvents(ByVal o As RadioButton)
-            AddHandler o.Click, AddressOf OnElementClick
             AddHandler o.CheckedChanged, AddressOf OnElementCheckedChanged
         End Sub
 
         Protected Overrides Sub UnhookControlEvents(ByVal o As RadioButton)
-            RemoveHandler o.Click, AddressOf OnElementClick
             RemoveHandler o.CheckedChanged, AddressOf OnElementCheckedChanged
         End Sub
     End Class
