@@ -17,6 +17,8 @@ Public Class CSVImport
         動作モード取得.Open("システム", gvConnectY, ADODB.CursorTypeEnum.adOpenDynamic)
         With 動作モード取得
             mvDefaultDataPath = .Fields("DefaultDataPath").Value
+            ' Without a last file the lists start in the CSV folder.
+            If mvPath = "" Then mvPath = .Fields("csvdir").Value
             .Close()
         End With
         動作モード取得 = Nothing
@@ -25,6 +27,7 @@ Public Class CSVImport
     Private Sub InitFileKind()
         With Me.FileKind
             .Items.Insert(0, "xlsxﾌｧｲﾙ (*.xlsx)")
+            .Items.Insert(1, "csvﾌｧｲﾙ (*.csv)")
             .SelectedIndex = 0
         End With
     End Sub
@@ -66,8 +69,9 @@ Public Class CSVImport
 
         On Error GoTo SetIniStringError
 
-        ' If the last file no longer exists, the lists stay where they start.
-        If File.Exists(mvPath) Then
+        ' If neither the last file nor the CSV folder exists, the lists stay where they start. For
+        ' the folder, ending in a backslash, the file name is "".
+        If File.Exists(mvPath) OrElse Directory.Exists(mvPath) Then
             Dim tmpFileName As String
             Dim tmpFolderName As String
 

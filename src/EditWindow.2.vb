@@ -52,10 +52,175 @@ Partial Public Class EditWindow
         MyBase.Dispose(disposing)
     End Sub
 
-    ' ---- 未実装 (CSV) ----
     ''' <summary>
-    ''' 選択中の項目 (mvCurControl.Index) の CSV 列を CSVSettei3 で選ぶ。
+    ''' 印刷: CSV 項目のあるラベルは CSVSettei (項目と列、印刷行、枚数、プリンタ)、ほかは wndPrevSelect (プリンタ、枚数)。
+    ''' どちらも「印刷」なら gvReturnVal = "印刷"。
+    ''' </summary>
+    Private Sub picPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles picPrint.Click
+        If ReadData() = False Then Exit Sub
+
+        If pfCSV項目あり() Then
+            ' CSVSettei は管理番号を gvReturnVal で受け取る
+            gvReturnVal = mvDenpyoNo
+            CSVSettei.ShowDialog()
+            CSVSettei.Dispose()
+        Else
+            wndPrevSelect.ShowDialog()
+            wndPrevSelect.Dispose()
+        End If
+
+        ' プリンタが変わると gsSetラベルサイズ がラベルの大きさと項目の位置を変えている
+        If gvLabelInfo.PrinterChange Then
+            Call SetPrinterLabel()
+            mv内容変更 = True
+            Call Rtn再描画()
+        End If
+
+        If gvReturnVal = "印刷" Then
+            Using pd As Printing.PrintDocument = pf印刷Document()
+                pd.Print()
+            End Using
+        End If
+    End Sub
+
+    Private Function pfCSV項目あり() As Boolean
+        Dim i As Short
+        For i = 0 To gvControlCnt - 1
+            If gvControl(i).TextType = CShort(LABEL_TEXTTYPE.LABEL_CSV) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' 印刷とプレビュー (LabelInsatsuPrev) の PrintDocument: gvDeviceName へ gvCSVDataH.Maisu 部、用紙はラベルの大きさ、
+    ''' 1ページがラベル1枚。CSV 項目があれば gv印刷行数 で選んだ行 (なければ全行) ごとに1枚で、CSV 項目はその行の値。
+    ''' </summary>
+    Friend Function pf印刷Document() As Printing.PrintDocument
+        Dim pd As New Printing.PrintDocument()
+        Dim rows As New List(Of Integer)
+        Dim p As Integer = 0
+        Dim i As Integer
+        ' ドット → mm → 1/100 インチ (印刷の Graphics の単位)
+        Dim zoom As Single = gcPixToMilli * gcMilliToPrtG
+
+        If pfCSV項目あり() Then
+            ' gv印刷行数 の最後の1つはデータの行ではない
+            For i = 0 To UBound(gv印刷行数) - 1
+                If gv印刷行数(i) = 1 Then rows.Add(i)
+            Next
+            ' 印刷行が空白なら全行 (CSVSettei)
+            If rows.Count = 0 Then
+                For i = 0 To UBound(gv印刷行数) - 1
+                    rows.Add(i)
+                Next
+            End If
+        Else
+            rows.Add(-1)
+        End If
+
+        pd.DocumentName = gcApriTitle
+        pd.PrinterSettings.PrinterName = gvDeviceName
+        pd.PrinterSettings.Copies = gvCSVDataH.Maisu
+        ' gsSetラベルサイズ は横向きの用紙の縦横を入れ替えてラベルにしている
+        pd.DefaultPageSettings.Landscape = False
+        pd.DefaultPageSettings.PaperSize = New Printing.PaperSize(gvLabelInfo.PaperName, CInt(gvLabelInfo.LabelWidthmm * gcMilliToPrtG), CInt(gvLabelInfo.LabelHeightmm * gcMilliToPrtG))
+        AddHandler pd.BeginPrint, Sub() p = 0
+        AddHandler pd.PrintPage, Sub(s As Object, e As Printing.PrintPageEventArgs)
+                                     ' キャンバスはラベルの2倍で、ラベルの左上が (LabelpixL, LabelpixT)
+                                     e.Graphics.TranslateTransform(-gvLabelInfo.LabelpixL * zoom, -gvLabelInfo.LabelpixT * zoom)
+                                     Call Rtnラベル描画(e.Graphics, zoom, True, rows(p))
+                                     p = p + 1
+                                     e.HasMorePages = p < rows.Count
+                                 End Sub
+        Return pd
+    End Function
+
+    Private Sub btnPrinterPropaty_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrinterPropaty.Click
+        Call SHInvokePrinterCommand(Me.Handle, PRINTACTION_PROPERTIES, gvDeviceName, Nothing, 1)
+        ' 用紙が変わっていればラベルの大きさも変わる (wndPrinterSelect と同じ)
+        Call gsSetラベルサイズ(gvDeviceName)
+        Call Rtn再描画()
+    End Sub
+
+    ''' <summary>
+    ''' 差し込みに使う CSV・Excel ファイルを選ぶ。
+    ''' </summary>
+    Private Sub btnCSVSelect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCSVSelect.Click
+        If ReadData() = False Then Exit Sub
+        Call RtnCSVファイル選択()
+    End Sub
+
+    ''' <summary>
+    ''' CSVImport でファイルを選び (前のファイルのフォルダ、初めは システム.csvdir)、RtnCSV登録 で読み込む。
+    ''' </summary>
+    Private Sub RtnCSVファイル選択()
+        gvReturnVal = gvCSVDataH.FilePath
+        CSVImport.ShowDialog()
+        CSVImport.Dispose()
+        If gvReturnVal <> "" Then Call RtnCSV登録(gvReturnVal)
+    End Sub
+
+    ''' <summary>
+    ''' CSVSettei2 でファイルの中身を見てシートを選び、「登録」なら gvCSVDataH (FilePath, sheetname, KoushinNitiji) と
+    ''' gvCSVData がそのファイルになる。
+    ''' </summary>
+    Private Sub RtnCSV登録(ByVal path As String)
+        gvReturnVal = path
+        CSVSettei2.ShowDialog()
+        CSVSettei2.Dispose()
+        If gvReturnVal <> "登録" Then Exit Sub
+        lblCSVFile.Text = gvCSVDataH.FilePath
+        mv内容変更 = True
+    End Sub
+
+    Private Sub btnSansyoBC_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSansyoBC.Click
+        Call RtnCSV列選択()
+    End Sub
+
+    Private Sub btnSansyoQR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSansyoQR.Click
+        Call RtnCSV列選択()
+    End Sub
+
+    ''' <summary>
+    ''' 選択中の項目 (mvCurControl.Index) の CSV 列を CSVSettei3 で選ぶ。選んだ列は Retsusu に入り、1行目の値を入力欄に出す。
+    ''' データファイルがなければ先に選び、保存したラベルを開いた後なら同じファイルを読み直す。
     ''' </summary>
     Private Sub RtnCSV列選択()
+        Dim idx As Short = mvCurControl.Index
+        Dim s As String
+
+        If idx = -1 Then Exit Sub
+        If gvCSVDataH.FilePath = "" Then
+            Call RtnCSVファイル選択()
+        ElseIf gvCSVData Is Nothing Then
+            Call RtnCSV登録(gvCSVDataH.FilePath)
+        End If
+        If gvCSVDataH.FilePath = "" Or gvCSVData Is Nothing Then Exit Sub
+
+        ' CSVSettei3 は controltype(0) = 1 (文字) のとき mojisu(0) を超える値を CSVError に出す
+        gvCSVDataH.Initialize()
+        gvCSVDataH.controltype(0) = gvControl(idx).t
+        gvCSVDataH.mojisu(0) = gvControl(idx).Mojisu
+        CSVSettei3.ShowDialog()
+        CSVSettei3.Dispose()
+        If gvReturnVal <> "OK" Then Exit Sub
+
+        gvControl(idx).Retsusu = gvCSVDataH.retsusu(0)
+        s = gvCSVData(gvControl(idx).Retsusu - 1, 0)
+        Select Case gvControl(idx).t
+            Case 1
+                mvCSVNoT = gvControl(idx).Retsusu
+                gvControl(idx).Text = s
+                txtMoji.Text = s
+            Case 4
+                mvCSVNoB = gvControl(idx).Retsusu
+                gvControl(idx).BarCodeText = s
+                txtBarCode.Text = s
+            Case 5
+                mvCSVNoQ = gvControl(idx).Retsusu
+                gvControl(idx).Text = s
+                txtQR.Text = s
+        End Select
+        mv内容変更 = True
     End Sub
 End Class

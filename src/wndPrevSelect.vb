@@ -242,7 +242,8 @@ Public Class wndPrevSelect
         Next
 
         ' The saved name is written only after a successful print or preview check, so it names a
-        ' printer that passed CheckPrinter.
+        ' printer that passed CheckPrinter. A saved printer that is no longer installed is not
+        ' offered: the first one is selected instead, as in CSVSettei.
         IniPrinterName = gfGetIniString("Insatsu", "ListPrinter")
 
         If ListPrinter.Items.Count > 0 Then
@@ -256,6 +257,7 @@ Public Class wndPrevSelect
                         Exit For
                     End If
                 Next
+                If ListPrinter.SelectedIndex < 0 Then ListPrinter.SelectedIndex = 0
             End If
         End If
 
@@ -267,8 +269,7 @@ Public Class wndPrevSelect
         Dim scrPrinterName As String
         Dim pos As Short
 
-        ' This expects a selected item; SetPrinterName leaves none when the saved printer is no
-        ' longer installed.
+        ' This expects a selected item; SetPrinterName selects one whenever a printer is installed.
         scrPrinterName = ListPrinter.Items(ListPrinter.SelectedIndex)
 
         Dim pinfo As PRINTER_INFO_2
