@@ -10,10 +10,13 @@ Public Class CSVSettei
     Const mcプレビュー As Short = 2
 
     ''' <summary>
-    ''' This gates the TextChanged and CheckedChanged handlers, and it is set True when a text box
-    ''' gains focus.
+    ''' This gates the TextChanged handlers, and it is set True when a text box gains focus.
     ''' </summary>
     Private mvChangeEvent As Boolean
+    ''' <summary>
+    ''' This gates optGyoRetsu's CheckedChanged, so choosing an item switches to column mode before
+    ''' any text box has had focus.
+    ''' </summary>
     Private mvChangeEventR As Boolean
     Private functionkey() As Button
     Private optGyoRetsu() As RadioButton
@@ -1226,10 +1229,10 @@ Public Class CSVSettei
 
     Private Sub optGyoRetsu_CheckedChanged(sender As Object, e As EventArgs)
         ' The index comes from character 13 of the name, the digit in "optGyoRetsu_N". It is read
-        ' before the mvChangeEvent check, so the name must keep that form even while events are
+        ' before the mvChangeEventR check, so the name must keep that form even while events are
         ' gated.
         Dim idx As Integer = CInt(gfStrMid(sender.name, 13, 2))
-        If mvChangeEvent = False Then Exit Sub
+        If mvChangeEventR = False Then Exit Sub
 
         Select Case idx
             Case 0

@@ -1,0 +1,101 @@
+Imports System.Text.RegularExpressions
+
+''' <summary>
+''' Printing through EditWindow's print button and its printer dialog to the stand-in label printer (the CUPS queue
+''' backed by cups-pdf, one PDF per job), and the paper size told by the lbc stand-in.
+''' </summary>
+Public Class PrintTests
+    Private ReadOnly w As EditWindow
+
+    Public Sub New()
+        NewProgramFolder()
+        ' gsSetラベルサイズ runs lbc64.exe from the current directory: the program's folder, as it is started
+        Directory.SetCurrentDirectory(Path.GetDirectoryName(New Uri(GetType(EditWindow).Assembly.CodeBase).LocalPath))
+        w = New EditWindow()
+        w.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Adds an object of kind t on top, in canvas dots, as the canvas makes it.</summary>
+    Friend Shared Function Add(ByVal t As Short, ByVal x0 As Single, ByVal y0 As Single, ByVal x1 As Single, ByVal y1 As Single) As Short
+        Dim i As Short = gvControlCnt
+        gvControl(i) = New ControlType With {.Meisyo = "T" & i, .t = t, .x0 = x0, .y0 = y0, .x1 = x1, .y1 = y1, .w = x1 - x0, .h = If(t = 4, 10, y1 - y0), .Kaiten = 1, .FontName = "IPAGothic", .FontSize = 12, .Width = 2, .Text = "ABC", .BarCodeText = "12345", .BarCodeSyuruiVal = 100, .Mojisu = 10}
+        gvObjectOrder(i) = i
+        gvControlCnt += 1
+        Return i
+    End Function
+
+    ''' <summary>Answers the next dialog of type T once it is shown (its ShowDialog waits meanwhile).</summary>
+    Friend Shared Sub Answer(Of T As Form)(ByVal act As Action(Of T))
+        Dim tm As New Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If TypeOf f Is T AndAlso f.Visible Then
+                                        tm.Stop()
+                                        act(CType(f, T))
+                                        Exit Sub
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
+    ''' <summary>
+    ''' The PDF cups-pdf writes for the job printed after start: its page count and the first page's size in mm.
+    ''' </summary>
+    Friend Shared Function PrintedPdf(ByVal start As Date) As (Pages As Integer, W As Double, H As Double)
+        Dim dirs() As String = {Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF"), "/var/spool/cups-pdf/ANONYMOUS"}
+        For k As Integer = 1 To 120
+            Threading.Thread.Sleep(500)
+            For Each d As String In dirs.Where(Function(x) Directory.Exists(x))
+                For Each f As FileInfo In New DirectoryInfo(d).GetFiles("*.pdf")
+                    If f.LastWriteTime >= start.AddSeconds(-1) AndAlso Date.Now - f.LastWriteTime > TimeSpan.FromSeconds(1) Then
+                        Dim s As String = Text.Encoding.ASCII.GetString(File.ReadAllBytes(f.FullName))
+                        Dim m As Match = Regex.Match(s, "/MediaBox\s*\[\s*0 0 ([\d.]+) ([\d.]+)")
+                        Return (Regex.Matches(s, "/Type\s*/Page(?!s)").Count, CDbl(m.Groups(1).Value) / 72 * 25.4, CDbl(m.Groups(2).Value) / 72 * 25.4)
+                    End If
+                Next
+            Next
+        Next
+        Throw New TimeoutException("no PDF from the LabelPrinter queue")
+    End Function
+
+    ' A label with each kind of object, 2 copies, through the print button and wndPrevSelect's 印刷 key; the printer
+    ' saved last is no longer installed, so the dialog offers the installed one.
+    <Fact>
+    Public Sub PrintButton_PrintsEachCopyOnALabelSizedPage()
+        Add(1, 100, 100, 200, 140)
+        Add(2, 100, 200, 300, 200)
+        Add(3, 350, 100, 450, 200)
+        Add(4, 100, 250, 300, 330)
+        Add(5, 350, 250, 430, 330)
+        gsPutIniString("Insatsu", "ListPrinter", "NoSuchPrinter")
+        Answer(Of wndPrevSelect)(Sub(f)
+                                     f.Maisu.Text = "2"
+                                     CallPrivate(f, "wndPrevSelect_KeyDown", f, New KeyEventArgs(gvFuncKeyCode(0)))
+                                 End Sub)
+        Dim start As Date = Date.Now
+
+        CallPrivate(w, "picPrint_Click", w.picPrint, EventArgs.Empty)
+
+        Assert.Equal("LabelPrinter", gvDeviceName)
+        Dim pdf = PrintedPdf(start)
+        Assert.Equal(2, pdf.Pages)
+        Assert.InRange(pdf.W, gvLabelInfo.LabelWidthmm - 1, gvLabelInfo.LabelWidthmm + 1)
+        Assert.InRange(pdf.H, gvLabelInfo.LabelHeightmm - 1, gvLabelInfo.LabelHeightmm + 1)
+    End Sub
+
+    ' lbc64.exe /P "<paper>" answers the size of the printer's default paper as the installed printers list it.
+    <Fact>
+    Public Sub SetLabelSize_TakesThePaperSizeFromLbc()
+        Dim ps As New Drawing.Printing.PrinterSettings With {.PrinterName = "LabelPrinter"}
+        Dim paper As Drawing.Printing.PaperSize = ps.PaperSizes.Cast(Of Drawing.Printing.PaperSize)().First(Function(p) p.PaperName = ps.DefaultPageSettings.PaperSize.PaperName)
+
+        gsSetラベルサイズ("LabelPrinter")
+
+        Assert.Equal(Math.Round(paper.Width * 0.254, 1), gvLabelInfo.LabelWidthmm, 2)
+        Assert.Equal(Math.Round(paper.Height * 0.254, 1), gvLabelInfo.LabelHeightmm, 2)
+        Assert.Equal(gvLabelInfo.LabelWidthmm * 8, gvLabelInfo.LabelWidthpix, 2)
+        Assert.Equal(gvLabelInfo.LabelHeightpix / 2, gvLabelInfo.LabelpixT, 2)
+    End Sub
+End Class
