@@ -11,15 +11,15 @@ Public Class PrintTests
         NewProgramFolder()
         ' gsSetラベルサイズ runs lbc64.exe from the current directory: the program's folder, as it is started
         Directory.SetCurrentDirectory(Path.GetDirectoryName(New Uri(GetType(EditWindow).Assembly.CodeBase).LocalPath))
+        ' The form's Load and handlers are called as showing it and its controls would; it is not needed on screen.
         w = New EditWindow()
-        w.Show()
-        Application.DoEvents()
+        CallPrivate(w, "EditWindow_Load", w, EventArgs.Empty)
     End Sub
 
     ''' <summary>Adds an object of kind t on top, in canvas dots, as the canvas makes it.</summary>
     Friend Shared Function Add(ByVal t As Short, ByVal x0 As Single, ByVal y0 As Single, ByVal x1 As Single, ByVal y1 As Single) As Short
         Dim i As Short = gvControlCnt
-        gvControl(i) = New ControlType With {.Meisyo = "T" & i, .t = t, .x0 = x0, .y0 = y0, .x1 = x1, .y1 = y1, .w = x1 - x0, .h = If(t = 4, 10, y1 - y0), .Kaiten = 1, .FontName = "IPAGothic", .FontSize = 12, .Width = 2, .Text = "ABC", .BarCodeText = "12345", .BarCodeSyuruiVal = 100, .Mojisu = 10}
+        gvControl(i) = New ControlType With {.Meisyo = "T" & i, .t = t, .x0 = x0, .y0 = y0, .x1 = x1, .y1 = y1, .w = x1 - x0, .h = If(t = 4, 10, y1 - y0), .Kaiten = 1, .FontName = "IPAGothic", .FontSize = 12, .Width = 2, .Text = "ABC", .BarCodeText = "12345", .BarCodeSyuruiVal = 100, .QRSize = 4, .Mojisu = 10}
         gvObjectOrder(i) = i
         gvControlCnt += 1
         Return i
@@ -64,11 +64,14 @@ Public Class PrintTests
     ' saved last is no longer installed, so the dialog offers the installed one.
     <Fact>
     Public Sub PrintButton_PrintsEachCopyOnALabelSizedPage()
-        Add(1, 100, 100, 200, 140)
-        Add(2, 100, 200, 300, 200)
-        Add(3, 350, 100, 450, 200)
-        Add(4, 100, 250, 300, 330)
-        Add(5, 350, 250, 430, 330)
+        gsSetラベルサイズ("LabelPrinter")
+        Dim L As Single = gvLabelInfo.LabelpixL
+        Dim T As Single = gvLabelInfo.LabelpixT
+        Add(1, L + 40, T + 40, L + 240, T + 80)
+        Add(2, L + 40, T + 120, L + 400, T + 120)
+        Add(3, L + 440, T + 40, L + 640, T + 240)
+        Add(4, L + 40, T + 280, L + 400, T + 360)
+        Add(5, L + 440, T + 280, L + 600, T + 440)
         gsPutIniString("Insatsu", "ListPrinter", "NoSuchPrinter")
         Answer(Of wndPrevSelect)(Sub(f)
                                      f.Maisu.Text = "2"
@@ -93,8 +96,9 @@ Public Class PrintTests
 
         gsSetラベルサイズ("LabelPrinter")
 
-        Assert.Equal(Math.Round(paper.Width * 0.254, 1), gvLabelInfo.LabelWidthmm, 2)
-        Assert.Equal(Math.Round(paper.Height * 0.254, 1), gvLabelInfo.LabelHeightmm, 2)
+        ' mm, rounded to whole mm by gsSetラベルサイズ
+        Assert.Equal(Math.Round(paper.Width * 0.254, MidpointRounding.AwayFromZero), gvLabelInfo.LabelWidthmm, 2)
+        Assert.Equal(Math.Round(paper.Height * 0.254, MidpointRounding.AwayFromZero), gvLabelInfo.LabelHeightmm, 2)
         Assert.Equal(gvLabelInfo.LabelWidthmm * 8, gvLabelInfo.LabelWidthpix, 2)
         Assert.Equal(gvLabelInfo.LabelHeightpix / 2, gvLabelInfo.LabelpixT, 2)
     End Sub
