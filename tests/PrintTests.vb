@@ -25,14 +25,17 @@ Public Class PrintTests
         Return i
     End Function
 
-    ''' <summary>Answers the next dialog of type T once it is shown (its ShowDialog waits meanwhile).</summary>
-    Friend Shared Sub Answer(Of T As Form)(ByVal act As Action(Of T))
+    ''' <summary>
+    ''' Answers the next dialog of type T once it is shown (its ShowDialog waits meanwhile): act runs on each tick
+    ''' until it returns True (False: the dialog is not ready yet).
+    ''' </summary>
+    Friend Shared Sub Answer(Of T As Form)(ByVal act As Func(Of T, Boolean))
         Dim tm As New Timer With {.Interval = 200}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
                                     If TypeOf f Is T AndAlso f.Visible Then
                                         tm.Stop()
-                                        act(CType(f, T))
+                                        If Not act(CType(f, T)) Then tm.Start()
                                         Exit Sub
                                     End If
                                 Next
@@ -73,10 +76,11 @@ Public Class PrintTests
         Add(4, L + 40, T + 280, L + 400, T + 360)
         Add(5, L + 440, T + 280, L + 600, T + 440)
         gsPutIniString("Insatsu", "ListPrinter", "NoSuchPrinter")
-        Answer(Of wndPrevSelect)(Sub(f)
+        Answer(Of wndPrevSelect)(Function(f)
                                      f.Maisu.Text = "2"
                                      CallPrivate(f, "wndPrevSelect_KeyDown", f, New KeyEventArgs(gvFuncKeyCode(0)))
-                                 End Sub)
+                                     Return True
+                                 End Function)
         Dim start As Date = Date.Now
 
         CallPrivate(w, "picPrint_Click", w.picPrint, EventArgs.Empty)
