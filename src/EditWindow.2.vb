@@ -183,7 +183,7 @@ Partial Public Class EditWindow
 
     ''' <summary>
     ''' 選択中の項目 (mvCurControl.Index) の CSV 列を CSVSettei3 で選ぶ。選んだ列は Retsusu に入り、1行目の値を入力欄に出す。
-    ''' データファイルがなければ先に選び、保存したラベルを開いた後なら同じファイルを読み直す。
+    ''' データファイルがなければ先に選び、保存したラベルを開いた後 (KoushinNitiji が空) なら同じファイルを読み直す。
     ''' </summary>
     Private Sub RtnCSV列選択()
         Dim idx As Short = mvCurControl.Index
@@ -192,7 +192,8 @@ Partial Public Class EditWindow
         If idx = -1 Then Exit Sub
         If gvCSVDataH.FilePath = "" Then
             Call RtnCSVファイル選択()
-        ElseIf gvCSVData Is Nothing Then
+        ElseIf gvCSVDataH.KoushinNitiji = "" Then
+            ' 開いたラベルのファイルはまだ読まれていない
             Call RtnCSV登録(gvCSVDataH.FilePath)
         End If
         If gvCSVDataH.FilePath = "" Or gvCSVData Is Nothing Then Exit Sub
