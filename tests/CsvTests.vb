@@ -85,10 +85,10 @@ Public Class CsvTests
                                             CallPrivate(f, "CSVSettei_KeyDown", f, New KeyEventArgs(gvFuncKeyCode(0)))
                                             Return True
                                         End Function)
-        Dim start As Date = Date.Now
 
-        CallPrivate(w, "picPrint_Click", w.picPrint, EventArgs.Empty)
+        Dim pages As Integer = PrintTests.PrintButton(w).Pages
 
+        Assert.Equal(2, pages)
         Assert.EndsWith("data." & ext, w.lblCSVFile.Text)
         Assert.Equal({0S, 1S, 1S}, gv印刷行数.Take(3).ToArray())
         For k As Integer = 0 To 2
@@ -97,7 +97,6 @@ Public Class CsvTests
                 Assert.Equal("R" & (r + 1) & "C" & (k + 1), gvCSVData(gvControl(items(k)).Retsusu - 1, r))
             Next
         Next
-        Assert.Equal(2, PrintTests.PrintedPdf(start).Pages)
     End Sub
 
     ' 参照 by a barcode item: its column chosen in CSVSettei3 goes into Retsusu, and the first row's value is shown.

@@ -44,9 +44,12 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
-    ''' The PDF cups-pdf writes for the job printed after start: its page count and the first page's size in mm.
+    ''' The print button, as its click calls it, and the PDF cups-pdf writes for the job: its page count and the first
+    ''' page's size in mm.
     ''' </summary>
-    Friend Shared Function PrintedPdf(ByVal start As Date) As (Pages As Integer, W As Double, H As Double)
+    Friend Shared Function PrintButton(ByVal w As EditWindow) As (Pages As Integer, W As Double, H As Double)
+        Dim start As Date = Date.Now
+        CallPrivate(w, "picPrint_Click", w.picPrint, EventArgs.Empty)
         Dim dirs() As String = {Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF"), "/var/spool/cups-pdf/ANONYMOUS"}
         For k As Integer = 1 To 120
             Threading.Thread.Sleep(500)
@@ -81,12 +84,10 @@ Public Class PrintTests
                                      CallPrivate(f, "wndPrevSelect_KeyDown", f, New KeyEventArgs(gvFuncKeyCode(0)))
                                      Return True
                                  End Function)
-        Dim start As Date = Date.Now
 
-        CallPrivate(w, "picPrint_Click", w.picPrint, EventArgs.Empty)
+        Dim pdf = PrintButton(w)
 
         Assert.Equal("LabelPrinter", gvDeviceName)
-        Dim pdf = PrintedPdf(start)
         Assert.Equal(2, pdf.Pages)
         Assert.InRange(pdf.W, gvLabelInfo.LabelWidthmm - 1, gvLabelInfo.LabelWidthmm + 1)
         Assert.InRange(pdf.H, gvLabelInfo.LabelHeightmm - 1, gvLabelInfo.LabelHeightmm + 1)
