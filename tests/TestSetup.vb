@@ -22,6 +22,16 @@ Friend Module TestSetup
     Friend ReadOnly Messages As New List(Of String)
     Private ReadOnly mvAnswer As New Threading.Timer(AddressOf AnswerMessageBoxes, Nothing, 300, 300)
 
+    ''' <summary>
+    ''' Exceptions thrown in the forms' event handlers while a test pumps messages (left behind by an earlier
+    ''' test's windows, say), kept here instead of the run-time's modal error dialog, which would wait for a user.
+    ''' </summary>
+    Friend ReadOnly EventErrors As New List(Of String)
+
+    Sub New()
+        AddHandler Application.ThreadException, Sub(sender, e) EventErrors.Add(e.Exception.ToString())
+    End Sub
+
     Private Sub AnswerMessageBoxes(ByVal state As Object)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If f.GetType().Name.Contains("MessageBox") AndAlso f.IsHandleCreated Then
