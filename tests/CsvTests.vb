@@ -15,17 +15,22 @@ Public Class CsvTests
         gsSetラベルサイズ("LabelPrinter")
     End Sub
 
-    ''' <summary>A data file of 3 rows and 3 columns, cell (r, c) = "RrCc"; .xlsx written with ClosedXML.</summary>
+    ''' <summary>Cell (r, c) of the data file: "RrCc", Japanese in the first (text) column ("行r列1").</summary>
+    Private Shared Function Cell(ByVal r As Integer, ByVal c As Integer) As String
+        Return If(c = 1, "行" & r & "列1", "R" & r & "C" & c)
+    End Function
+
+    ''' <summary>A data file of 3 rows and 3 columns; .csv in UTF-8 (the locale's encoding), .xlsx written with ClosedXML.</summary>
     Private Function DataFile(ByVal ext As String) As String
         Dim f As String = Path.Combine(dir, "data." & ext)
         If ext = "csv" Then
-            File.WriteAllLines(f, {"R1C1,R1C2,R1C3", "R2C1,R2C2,R2C3", "R3C1,R3C2,R3C3"})
+            File.WriteAllLines(f, Enumerable.Range(1, 3).Select(Function(r) Cell(r, 1) & "," & Cell(r, 2) & "," & Cell(r, 3)))
         Else
             Using wb As New ClosedXML.Excel.XLWorkbook()
                 Dim ws As ClosedXML.Excel.IXLWorksheet = wb.Worksheets.Add("Sheet1")
                 For r As Integer = 1 To 3
                     For c As Integer = 1 To 3
-                        ws.Cell(r, c).Value = "R" & r & "C" & c
+                        ws.Cell(r, c).Value = Cell(r, c)
                     Next
                 Next
                 wb.SaveAs(f)
@@ -68,7 +73,7 @@ Public Class CsvTests
     End Sub
 
     ' A text, a barcode and a QR item bound to columns 1-3 in CSVSettei, rows 2-3 picked: one label per row, each item
-    ' taking its column of that row.
+    ' taking its column of that row, the text's Japanese values as the file holds them.
     <Theory>
     <InlineData("csv")>
     <InlineData("xlsx")>
@@ -94,7 +99,7 @@ Public Class CsvTests
         For k As Integer = 0 To 2
             Assert.Equal(k + 1, gvControl(items(k)).Retsusu)
             For r As Integer = 1 To 2
-                Assert.Equal("R" & (r + 1) & "C" & (k + 1), gvCSVData(gvControl(items(k)).Retsusu - 1, r))
+                Assert.Equal(Cell(r + 1, k + 1), gvCSVData(gvControl(items(k)).Retsusu - 1, r))
             Next
         Next
     End Sub
