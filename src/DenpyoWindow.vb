@@ -417,7 +417,7 @@ Public Class DenpyoWindow
         vConvDate = vyear & "/" & vmonth & "/" & vday & " " & "00:00:00"
 
         vTime = DateTime.Parse(vConvDate)
-        Hizuke.Text = vTime
+        Hizuke.Value = vTime
     End Sub
 
 

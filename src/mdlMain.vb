@@ -64,6 +64,7 @@ Module mdlMain
         gvMVEDirPath = gvProgPath & "\MVE\"
         IO.Directory.CreateDirectory(gvWorkPath)
         IO.Directory.CreateDirectory(gvDataPath)
+        IO.Directory.CreateDirectory(gvMVEDirPath)
 
         For i = 0 To 11
             gvFuncKeyCode(i) = Keys.F1 + i

@@ -68,13 +68,21 @@ Public Class CommandTests
         tm.Start()
     End Sub
 
-    ''' <summary>Searches DenpyoWindow's list by title and today's date and picks the first row, as a user does.</summary>
+    ''' <summary>
+    ''' Searches DenpyoWindow's list by title and today's date, picked with カレンダー after the box was ticked on
+    ''' another day, and picks the first row, as a user does.
+    ''' </summary>
     Private Sub PickFromList(ByVal title As String)
         OnDialog(GetType(DenpyoWindow), Sub(f)
                                               Dim d As DenpyoWindow = f
                                               d.txtTitle.Text = title
-                                              d.Hizuke.Value = Today
+                                              d.Hizuke.Value = Today.AddDays(-3)
                                               d.Hizuke.Checked = True
+                                              OnDialog(GetType(wndCalendar), Sub(c)
+                                                                                 CType(c, wndCalendar).MonthCalendar1.SetDate(Today)
+                                                                                 CType(c, wndCalendar).CommandButton.PerformClick()
+                                                                             End Sub)
+                                              CallPrivate(d, "btnCalendar_Click", d.btnCalendar, EventArgs.Empty)
                                               CallPrivate(d, "btnClick", 0)
                                               d.DataGridView1.CurrentCell = d.DataGridView1.Rows(1).Cells(0)
                                               CallPrivate(d, "SelectUser")
