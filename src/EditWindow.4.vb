@@ -201,20 +201,10 @@ Partial Public Class EditWindow
             ' Later entries of gvObjectOrder are tested first, and the first hit wins.
             For ii = gvControlCnt - 1 To 0 Step -1
                 mx = gvObjectOrder(ii)
-                ' Handles come before the body, whose test also covers the ends and corners, so
-                ' a pointer on a handle resizes instead of moving.
-                Dim pt As Short = pf端点番号(gvControl(mx), xx, yy)
-                If pt <> -1 Then
-                    overflg = True
-                    mvCurControl.Mode = 1
-                    mvCurControl.OverIdx = mx
-                    mvCurControl.OverPoint = pt
-                    Exit For
-                End If
                 If gvControl(mx).t = 3 Then
                     ' A type 3 shape is hit only on its border, within 2 units of one of its four
-                    ' edges, so a pointer well inside the rectangle falls through to the next
-                    ' shape.
+                    ' edges, so a pointer well inside the rectangle falls through to the corner
+                    ' tests and then to the next shape.
                     If (gvControl(mx).waku_x0 - 2 <= xx And gvControl(mx).waku_x0 + 2 >= xx And gvControl(mx).waku_y0 - 2 <= yy And gvControl(mx).waku_y1 + 2 >= yy) Or (gvControl(mx).waku_x0 - 2 <= xx And gvControl(mx).waku_x1 + 2 >= xx And gvControl(mx).waku_y0 - 2 <= yy And gvControl(mx).waku_y0 + 2 >= yy) Or (gvControl(mx).waku_x1 - 2 <= xx And gvControl(mx).waku_x1 + 2 >= xx And gvControl(mx).waku_y0 - 2 <= yy And gvControl(mx).waku_y1 + 2 >= yy) Or (gvControl(mx).waku_x0 - 2 <= xx And gvControl(mx).waku_x1 + 2 >= xx And gvControl(mx).waku_y1 - 2 <= yy And gvControl(mx).waku_y1 + 2 >= yy) Then
                         drugflg = True
                         mvCurControl.Mode = 0
@@ -292,6 +282,53 @@ Partial Public Class EditWindow
                     End If
                 End If
 
+                ' A body hit above has already left the loop, so these handle tests only see
+                ' pointers the body test missed for this shape.
+                If gvControl(mx).t = 2 Then
+                    ' The handle radius is 10 units in unzoomed, snapped coordinates.
+                    If Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 0
+                        Exit For
+                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 1
+                        Exit For
+                    End If
+                End If
+                ' OverPoint numbers the corners clockwise: 0=(x0,y0), 1=(x1,y0), 2=(x1,y1),
+                ' 3=(x0,y1).
+                If gvControl(mx).t = 6 Or gvControl(mx).t = 3 Then
+                    If Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 0 '4隅のリサイズは未対応
+                        Exit For
+                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 1 '4隅のリサイズは未対応
+                        Exit For
+                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 2 '4隅のリサイズは未対応
+                        Exit For
+                    ElseIf Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 3 '4隅のリサイズは未対応
+                        Exit For
+                    End If
+                End If
             Next
 
         End If
@@ -1664,27 +1701,4 @@ Partial Public Class EditWindow
         Call ps表示()
     End Sub
 #End Region
-
-    ''' <summary>
-    ''' 点 (xx, yy) から半径 10 (ズーム前・グリッド後の単位) 以内にある端点・角の番号、なければ -1。
-    ''' 直線は 0=(x0,y0), 1=(x1,y1)。四角・画像の角は (x0,y0) から時計回りに 0=(x0,y0), 1=(x1,y0), 2=(x1,y1), 3=(x0,y1)。
-    ''' </summary>
-    Private Function pf端点番号(ByVal c As ControlType, ByVal xx As Integer, ByVal yy As Integer) As Short
-        Dim px() As Single
-        Dim py() As Single
-        Dim k As Short
-        If c.t = 2 Then
-            px = {c.x0, c.x1}
-            py = {c.y0, c.y1}
-        ElseIf c.t = 3 Or c.t = 6 Then
-            px = {c.x0, c.x1, c.x1, c.x0}
-            py = {c.y0, c.y0, c.y1, c.y1}
-        Else
-            Return -1
-        End If
-        For k = 0 To px.Length - 1
-            If Sqrt((xx - px(k)) ^ 2 + (yy - py(k)) ^ 2) < 10 Then Return k
-        Next
-        Return -1
-    End Function
 End Class

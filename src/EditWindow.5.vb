@@ -87,13 +87,261 @@ Partial Public Class EditWindow
 
 #End Region
 
+    Private Sub btnTateCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTateCenter.Click
+        Dim i As Short
+        Dim yMid As Integer = 0
+        Dim center_count As Short = 0
+        Dim y_temp As Integer = 0
+
+        '中心位置を取得
+        i = 0
+        ' IndexList is read from slot 0 up to the first -1, so the selection must be packed at the
+        ' front; entries after a -1 are never seen.
+        Do
+            Dim idx As Short = mvCurControl.IndexList(i)
+            If Not (idx = -1) Then
+                ' Types 1, 4, 5 and 6 take their bottom from y1 or from Kaiten. Every other type
+                ' uses y1 for type 3 and y0 + h for the rest.
+                If gvControl(idx).t = 1 Or gvControl(idx).t = 4 Or gvControl(idx).t = 5 Or gvControl(idx).t = 6 Then
+                    If gvControl(idx).t = 6 Then
+                        '直線
+                        y_temp = gvControl(idx).y1
+                    Else
+                        '四角・楕円
+                        Select Case gvControl(idx).Kaiten
+                            ' Kaiten 1 and 3 measure the extent with h, and 2 and 4 with w. Type 4
+                            ' scales h by 8 here, and this must stay identical in both passes or
+                            ' the items will not meet.
+                            Case 1
+                                If gvControl(idx).t = 4 Then
+                                    'QRの場合は大きさが２倍の誤差を加味する
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h * 8
+                                Else
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h
+                                End If
+                            Case 2
+                                y_temp = gvControl(idx).y0 + gvControl(idx).w
+                            Case 3
+                                If gvControl(idx).t = 4 Then
+                                    'QRの場合は大きさが２倍の誤差を加味する
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h * 8
+                                Else
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h
+                                End If
+                            Case 4
+                                y_temp = gvControl(idx).y0 + gvControl(idx).w
+                        End Select
+                    End If
+                Else
+                    '円弧
+                    If gvControl(idx).t = 3 Then
+                        y_temp = gvControl(idx).y1
+                    Else
+                        'だ円
+                        y_temp = gvControl(idx).y0 + gvControl(idx).h
+                    End If
+                End If
+                ' The midpoint (y0 + y_temp) / 2 is a Double, and with Option Strict Off each
+                ' addition rounds yMid back to an Integer, with halves going to the even number.
+                ' For example, y0 = 10 and y_temp = 31 give 20.5, which adds 20 to a yMid of 0.
+                yMid += (gvControl(idx).y0 + y_temp) / 2
+                center_count += 1
+            Else
+                Exit Do
+            End If
+            i += 1
+        Loop While 999 >= i
+        ' yMid becomes the average midpoint, again rounded to an Integer. For example, midpoints
+        ' 20 and 41 give 30.5, which rounds to 30.
+        yMid /= center_count
+
+        '中心に合わせる
+        i = 0
+        Do
+            Dim idx As Short = mvCurControl.IndexList(i)
+            If Not (idx = -1) Then
+                If gvControl(idx).t = 1 Or gvControl(idx).t = 4 Or gvControl(idx).t = 5 Or gvControl(idx).t = 6 Then
+                    If gvControl(idx).t = 6 Then
+                        '直線
+                        y_temp = gvControl(idx).y1
+                    Else
+                        '四角・楕円
+                        Select Case gvControl(idx).Kaiten
+                            Case 1
+                                If gvControl(idx).t = 4 Then
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h * 8
+                                Else
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h
+                                End If
+                            Case 2
+                                y_temp = gvControl(idx).y0 + gvControl(idx).w
+                            Case 3
+                                If gvControl(idx).t = 4 Then
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h * 8
+                                Else
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h
+                                End If
+                            Case 4
+                                y_temp = gvControl(idx).y0 + gvControl(idx).w
+                        End Select
+                    End If
+                Else
+                    '円弧
+                    If gvControl(idx).t = 3 Then
+                        y_temp = gvControl(idx).y1
+                    Else
+                        'だ円
+                        y_temp = gvControl(idx).y0 + gvControl(idx).h
+                    End If
+                End If
+                ' dh moves y0 and y1 by the same amount, so each item keeps its height and only
+                ' its midpoint lands on yMid.
+                Dim dh As Integer = yMid - (gvControl(idx).y0 + y_temp) / 2
+                gvControl(idx).y0 += dh
+                gvControl(idx).y1 += dh
+
+                ' The old_ coordinates are set to the moved position before the history save
+                ' below.
+                gvControl(idx).old_y0 = gvControl(idx).y0
+                gvControl(idx).old_y1 = gvControl(idx).y1
+
+            Else
+                Exit Do
+            End If
+            i += 1
+        Loop While 999 >= i
+
+        ' These run once, after every selected item has moved, so the whole alignment is saved as
+        ' one history entry and then redrawn.
+        Call SetDrugwaku()
+        Call SaveControlRireki()
+        Call Rtn再描画()
+    End Sub
+
+    Private Sub btnTateBottom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTateBottom.Click
+        Dim i As Short
+        ' Starting far below any expected coordinate means the first item's bottom always replaces
+        ' it; a y_temp at or below -99999 would never be taken.
+        Dim yMid As Integer = -99999
+        Dim y_temp As Integer = 0
+        Dim dy As Integer = 0
+
+        '一番下の位置を取得
+        i = 0
+        Do
+            Dim idx As Short = mvCurControl.IndexList(i)
+            If Not (idx = -1) Then
+                If gvControl(idx).t = 1 Or gvControl(idx).t = 4 Or gvControl(idx).t = 5 Or gvControl(idx).t = 6 Then
+                    If gvControl(idx).t = 6 Then
+                        '直線
+                        y_temp = gvControl(idx).y1
+                    Else
+                        '四角・楕円
+                        Select Case gvControl(idx).Kaiten
+                            Case 1
+                                If gvControl(idx).t = 4 Then
+                                    'QRの場合は大きさに２倍の誤差を加味する
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h * 8
+                                Else
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h
+                                End If
+                            Case 2
+                                y_temp = gvControl(idx).y0 + gvControl(idx).w
+                            Case 3
+                                If gvControl(idx).t = 4 Then
+                                    'QRの場合は大きさが２倍の誤差を加味する
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h * 8
+                                Else
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h
+                                End If
+                            Case 4
+                                y_temp = gvControl(idx).y0 + gvControl(idx).w
+                        End Select
+                    End If
+                Else
+                    '円弧
+                    If gvControl(idx).t = 3 Then
+                        y_temp = gvControl(idx).y1
+                    Else
+                        'だ円
+                        y_temp = gvControl(idx).y0 + gvControl(idx).h
+                    End If
+                End If
+                ' yMid keeps the largest bottom value across the selection.
+                If yMid < y_temp Then yMid = y_temp
+            Else
+                Exit Do
+            End If
+            i += 1
+        Loop While 999 >= i
+
+        '一番下に合わせる
+        i = 0
+        Do
+            Dim idx As Short = mvCurControl.IndexList(i)
+            If Not (idx = -1) Then
+                If gvControl(idx).t = 1 Or gvControl(idx).t = 4 Or gvControl(idx).t = 5 Or gvControl(idx).t = 6 Then
+                    If gvControl(idx).t = 6 Then
+                        '直線
+                        y_temp = gvControl(idx).y1
+                    Else
+                        '四角・楕円
+                        Select Case gvControl(idx).Kaiten
+                            Case 1
+                                If gvControl(idx).t = 4 Then
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h * 8
+                                Else
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h
+                                End If
+                            Case 2
+                                y_temp = gvControl(idx).y0 + gvControl(idx).w
+                            Case 3
+                                If gvControl(idx).t = 4 Then
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h * 8
+                                Else
+                                    y_temp = gvControl(idx).y0 + gvControl(idx).h
+                                End If
+                            Case 4
+                                y_temp = gvControl(idx).y0 + gvControl(idx).w
+                        End Select
+                    End If
+                Else
+                    '円弧
+                    If gvControl(idx).t = 3 Then
+                        y_temp = gvControl(idx).y1
+                    Else
+                        'だ円
+                        y_temp = gvControl(idx).y0 + gvControl(idx).h
+                    End If
+                End If
+                ' dy is how far this item's bottom is from the lowest bottom. For example, a
+                ' bottom of 80 and a target of 120 give dy = -40, so y0 and y1 each grow by 40.
+                dy = y_temp - yMid
+                gvControl(idx).y0 -= dy
+                gvControl(idx).y1 -= dy
+
+                gvControl(idx).old_y0 = gvControl(idx).y0
+                gvControl(idx).old_y1 = gvControl(idx).y1
+            Else
+                Exit Do
+            End If
+            i += 1
+        Loop While 999 >= i
+
+        ' Frame, history and redraw follow the same order as in the centre alignment, after all
+        ' items have moved.
+        Call SetDrugwaku()
+        Call SaveControlRireki()
+        Call Rtn再描画()
+    End Sub
+
     ''' <summary>
-    ''' 整列ボタン: 選択中の項目 (IndexList) を左・横中央・右 (btnYoko*)、上・縦中央・下 (btnTate*) に揃える。
+    ''' 整列ボタン (btnTateCenter・btnTateBottom のほか): 選択中の項目 (IndexList) を左・横中央・右 (btnYoko*)、上 (btnTateTop) に揃える。
     ''' 各項目の外形は SetDrugwaku の枠 (文字・QR は Kaiten 2/4 で w と h が入れ替わり、バーコードの h は mm で 8 倍、直線は両端)。
     ''' 中央は各項目の中点の平均、端は一番外側の項目の端。位置は整数に丸め、全体で一つの履歴にする。
     ''' </summary>
-    Private Sub btn整列_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnYokoLeft.Click, btnYokoCenter.Click, btnYokoRight.Click, btnTateTop.Click, btnTateCenter.Click, btnTateBottom.Click
-        Dim k As Integer = Array.IndexOf(New Object() {btnYokoLeft, btnYokoCenter, btnYokoRight, btnTateTop, btnTateCenter, btnTateBottom}, sender)
+    Private Sub btn整列_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnYokoLeft.Click, btnYokoCenter.Click, btnYokoRight.Click, btnTateTop.Click
+        Dim k As Integer = Array.IndexOf(New Object() {btnYokoLeft, btnYokoCenter, btnYokoRight, btnTateTop}, sender)
         Dim yoko As Boolean = k < 3
         Dim pos As Short = k Mod 3
         Dim i As Short
@@ -148,10 +396,23 @@ Partial Public Class EditWindow
         Call setsize_txtNyuryoku(txtNyuryoku.Text)
     End Sub
 
-    Private Sub chkMoji_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKetakugiri.CheckedChanged, chkOrikaesi.CheckedChanged, chkPropo.CheckedChanged
+    Private Sub chkKetakugiri_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKetakugiri.CheckedChanged
+        ' An Index of -1 means no current item, so the handler returns before indexing gvControl.
+        If mvCurControl.Index = -1 Then Exit Sub
+        If gvControl(mvCurControl.Index).t = 1 Then '固定文字
+            mv内容変更 = True
+            ' The item's current x0 and y0 are passed, rounded by CInt, so the text is rebuilt in
+            ' place with the new digit grouping.
+            Call Set文字情報(mvCurControl.Index, CInt(gvControl(mvCurControl.Index).x0), CInt(gvControl(mvCurControl.Index).y0), -1)
+            ' Saving happens after Set文字情報, so the history holds the updated text.
+            Call SaveControlRireki()
+            Call Rtn再描画()
+        End If
+    End Sub
+
+    Private Sub chkMoji_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOrikaesi.CheckedChanged, chkPropo.CheckedChanged
         If Not pf選択中(1) Then Exit Sub
         With gvControl(mvCurControl.Index)
-            If sender Is chkKetakugiri Then .Ketakugiri = sender.Checked
             If sender Is chkOrikaesi Then .Orikaesi = sender.Checked
             If sender Is chkPropo Then .Propo = sender.Checked
         End With

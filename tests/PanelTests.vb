@@ -277,6 +277,7 @@ Public Class PanelTests
     Public Sub Alignment_MovesTheSelectionToItsEdgeOrCentre()
         Dim t As Short = AddText(100, 100)
         Dim l As Short = Add(2, 300, 200, 340, 120)
+        Dim d As Short = Add(2, 500, 100, 540, 180)
         Dim b As Short = Add(4, 200, 400, 0, 0, 0, 10)
         ' nothing selected: nothing moves, nothing fails
         Pick()
@@ -284,20 +285,45 @@ Public Class PanelTests
         Click(w.btnTateBottom)
         Assert.Equal(200.0!, gvControl(l).y0)
 
-        Pick(t, l, b)
+        Pick(t, l, d, b)
         Click(w.btnTateBottom)
-        ' the lowest bottom is the barcode's, 400 + 10 mm × 8; a line's bottom is its lower end
+        ' the lowest bottom is the barcode's, 400 + 10 mm × 8; a line's bottom is its lower end, drawn up or down
         Assert.InRange(gvControl(t).y0 + gvControl(t).h, 479.5!, 480.5!)
-        Assert.Equal(480.0!, gvControl(l).y0)
-        Assert.Equal(400.0!, gvControl(l).y1)
+        Assert.Equal({480.0!, 400.0!, 400.0!, 480.0!}, {gvControl(l).y0, gvControl(l).y1, gvControl(d).y0, gvControl(d).y1})
         Click(w.btnYokoLeft)
         Assert.Equal(100.0!, gvControl(l).x0)
         Assert.Equal(100.0!, gvControl(b).x0)
         Click(w.btnTateTop)
         Assert.Equal(400.0!, gvControl(t).y0)
-        ' centres meet, to the whole dot
+        ' centres meet, to the whole dot; a line's centre is its middle
         Click(w.btnYokoCenter)
         Assert.InRange(gvControl(b).x0 + gvControl(b).w / 2 - (gvControl(l).x0 + 20), -1, 1)
         Assert.InRange(gvControl(t).x0 + gvControl(t).w / 2 - (gvControl(l).x0 + 20), -1, 1)
+        Click(w.btnTateCenter)
+        For Each m As Single In {gvControl(t).y0 + gvControl(t).h / 2, (gvControl(l).y0 + gvControl(l).y1) / 2, (gvControl(d).y0 + gvControl(d).y1) / 2}
+            Assert.InRange(m - (gvControl(b).y0 + 40), -1, 1)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DigitGrouping_RegroupsTheSelectedTextOnly()
+        Dim i As Short = AddText(100, 100)
+        Dim j As Short = AddText(100, 200)
+        gvControl(i).Text = "1234567"
+        gvControl(j).Ketakugiri = True
+        Pick(i)
+        Dim w0 As Single = gvControl(i).w
+
+        Click(w.chkKetakugiri)
+        Assert.True(gvControl(i).Ketakugiri)
+        Assert.True(gvControl(i).w > w0)
+
+        ' showing another text's grouping in the panel changes nothing
+        Dim steps As Short = gvControlRirekiCnt
+        GetType(EditWindow).GetField("mv内容変更", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(w, False)
+        Pick(j)
+        Pick(i)
+        Assert.Equal(steps, gvControlRirekiCnt)
+        Assert.False(GetType(EditWindow).GetField("mv内容変更", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w))
     End Sub
 End Class
