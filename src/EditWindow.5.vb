@@ -152,7 +152,8 @@ Partial Public Class EditWindow
             i += 1
         Loop While 999 >= i
         ' yMid becomes the average midpoint, again rounded to an Integer. For example, midpoints
-        ' 20 and 41 give 30.5, which rounds to 30.
+        ' 20 and 41 give 30.5, which rounds to 30. With nothing selected there is nothing to align.
+        If center_count = 0 Then Exit Sub
         yMid /= center_count
 
         '中心に合わせる
