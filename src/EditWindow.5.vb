@@ -101,7 +101,7 @@ Partial Public Class EditWindow
             Dim idx As Short = mvCurControl.IndexList(i)
             If Not (idx = -1) Then
                 ' Types 1, 4, 5 and 6 take their bottom from y1 or from Kaiten. Every other type
-                ' uses y1 for type 3 and y0 + h for the rest.
+                ' uses y1: a box's bottom, a line's other end.
                 If gvControl(idx).t = 1 Or gvControl(idx).t = 4 Or gvControl(idx).t = 5 Or gvControl(idx).t = 6 Then
                     If gvControl(idx).t = 6 Then
                         '直線
@@ -137,8 +137,8 @@ Partial Public Class EditWindow
                     If gvControl(idx).t = 3 Then
                         y_temp = gvControl(idx).y1
                     Else
-                        'だ円
-                        y_temp = gvControl(idx).y0 + gvControl(idx).h
+                        '直線 (h は 0)
+                        y_temp = gvControl(idx).y1
                     End If
                 End If
                 ' The midpoint (y0 + y_temp) / 2 is a Double, and with Option Strict Off each
@@ -191,8 +191,8 @@ Partial Public Class EditWindow
                     If gvControl(idx).t = 3 Then
                         y_temp = gvControl(idx).y1
                     Else
-                        'だ円
-                        y_temp = gvControl(idx).y0 + gvControl(idx).h
+                        '直線 (h は 0)
+                        y_temp = gvControl(idx).y1
                     End If
                 End If
                 ' dh moves y0 and y1 by the same amount, so each item keeps its height and only
@@ -264,8 +264,8 @@ Partial Public Class EditWindow
                     If gvControl(idx).t = 3 Then
                         y_temp = gvControl(idx).y1
                     Else
-                        'だ円
-                        y_temp = gvControl(idx).y0 + gvControl(idx).h
+                        '直線 (h は 0)
+                        y_temp = Math.Max(gvControl(idx).y0, gvControl(idx).y1)
                     End If
                 End If
                 ' yMid keeps the largest bottom value across the selection.
@@ -311,8 +311,8 @@ Partial Public Class EditWindow
                     If gvControl(idx).t = 3 Then
                         y_temp = gvControl(idx).y1
                     Else
-                        'だ円
-                        y_temp = gvControl(idx).y0 + gvControl(idx).h
+                        '直線 (h は 0)
+                        y_temp = Math.Max(gvControl(idx).y0, gvControl(idx).y1)
                     End If
                 End If
                 ' dy is how far this item's bottom is from the lowest bottom. For example, a
