@@ -201,10 +201,57 @@ Partial Public Class EditWindow
             ' Later entries of gvObjectOrder are tested first, and the first hit wins.
             For ii = gvControlCnt - 1 To 0 Step -1
                 mx = gvObjectOrder(ii)
+                ' Handles come before the body, whose test also covers the ends and corners, so
+                ' a pointer on a handle resizes instead of moving.
+                If gvControl(mx).t = 2 Then
+                    ' The handle radius is 10 units in unzoomed, snapped coordinates.
+                    If Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 0
+                        Exit For
+                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 1
+                        Exit For
+                    End If
+                End If
+                ' OverPoint numbers the corners clockwise: 0=(x0,y0), 1=(x1,y0), 2=(x1,y1),
+                ' 3=(x0,y1).
+                If gvControl(mx).t = 6 Or gvControl(mx).t = 3 Then
+                    If Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 0
+                        Exit For
+                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 1
+                        Exit For
+                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 2
+                        Exit For
+                    ElseIf Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
+                        overflg = True
+                        mvCurControl.Mode = 1
+                        mvCurControl.OverIdx = mx
+                        mvCurControl.OverPoint = 3
+                        Exit For
+                    End If
+                End If
                 If gvControl(mx).t = 3 Then
                     ' A type 3 shape is hit only on its border, within 2 units of one of its four
-                    ' edges, so a pointer well inside the rectangle falls through to the corner
-                    ' tests and then to the next shape.
+                    ' edges, so a pointer well inside the rectangle falls through to the next
+                    ' shape.
                     If (gvControl(mx).waku_x0 - 2 <= xx And gvControl(mx).waku_x0 + 2 >= xx And gvControl(mx).waku_y0 - 2 <= yy And gvControl(mx).waku_y1 + 2 >= yy) Or (gvControl(mx).waku_x0 - 2 <= xx And gvControl(mx).waku_x1 + 2 >= xx And gvControl(mx).waku_y0 - 2 <= yy And gvControl(mx).waku_y0 + 2 >= yy) Or (gvControl(mx).waku_x1 - 2 <= xx And gvControl(mx).waku_x1 + 2 >= xx And gvControl(mx).waku_y0 - 2 <= yy And gvControl(mx).waku_y1 + 2 >= yy) Or (gvControl(mx).waku_x0 - 2 <= xx And gvControl(mx).waku_x1 + 2 >= xx And gvControl(mx).waku_y1 - 2 <= yy And gvControl(mx).waku_y1 + 2 >= yy) Then
                         drugflg = True
                         mvCurControl.Mode = 0
@@ -282,53 +329,6 @@ Partial Public Class EditWindow
                     End If
                 End If
 
-                ' A body hit above has already left the loop, so these handle tests only see
-                ' pointers the body test missed for this shape.
-                If gvControl(mx).t = 2 Then
-                    ' The handle radius is 10 units in unzoomed, snapped coordinates.
-                    If Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
-                        overflg = True
-                        mvCurControl.Mode = 1
-                        mvCurControl.OverIdx = mx
-                        mvCurControl.OverPoint = 0
-                        Exit For
-                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
-                        overflg = True
-                        mvCurControl.Mode = 1
-                        mvCurControl.OverIdx = mx
-                        mvCurControl.OverPoint = 1
-                        Exit For
-                    End If
-                End If
-                ' OverPoint numbers the corners clockwise: 0=(x0,y0), 1=(x1,y0), 2=(x1,y1),
-                ' 3=(x0,y1).
-                If gvControl(mx).t = 6 Or gvControl(mx).t = 3 Then
-                    If Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
-                        overflg = True
-                        mvCurControl.Mode = 1
-                        mvCurControl.OverIdx = mx
-                        mvCurControl.OverPoint = 0 '4隅のリサイズは未対応
-                        Exit For
-                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y0) ^ 2) < 10 Then
-                        overflg = True
-                        mvCurControl.Mode = 1
-                        mvCurControl.OverIdx = mx
-                        mvCurControl.OverPoint = 1 '4隅のリサイズは未対応
-                        Exit For
-                    ElseIf Sqrt((xx - gvControl(mx).x1) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
-                        overflg = True
-                        mvCurControl.Mode = 1
-                        mvCurControl.OverIdx = mx
-                        mvCurControl.OverPoint = 2 '4隅のリサイズは未対応
-                        Exit For
-                    ElseIf Sqrt((xx - gvControl(mx).x0) ^ 2 + (yy - gvControl(mx).y1) ^ 2) < 10 Then
-                        overflg = True
-                        mvCurControl.Mode = 1
-                        mvCurControl.OverIdx = mx
-                        mvCurControl.OverPoint = 3 '4隅のリサイズは未対応
-                        Exit For
-                    End If
-                End If
             Next
 
         End If
