@@ -402,6 +402,7 @@ Partial Public Class EditWindow
         If mvCurControl.Index = -1 Then Exit Sub
         If gvControl(mvCurControl.Index).t = 1 Then '固定文字
             mv内容変更 = True
+            gvControl(mvCurControl.Index).Ketakugiri = chkKetakugiri.Checked
             ' The item's current x0 and y0 are passed, rounded by CInt, so the text is rebuilt in
             ' place with the new digit grouping.
             Call Set文字情報(mvCurControl.Index, CInt(gvControl(mvCurControl.Index).x0), CInt(gvControl(mvCurControl.Index).y0), -1)

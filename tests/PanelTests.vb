@@ -310,7 +310,6 @@ Public Class PanelTests
         Dim i As Short = AddText(100, 100)
         Dim j As Short = AddText(100, 200)
         gvControl(i).Text = "1234567"
-        gvControl(j).Ketakugiri = True
         Pick(i)
         Dim w0 As Single = gvControl(i).w
 
@@ -323,6 +322,7 @@ Public Class PanelTests
         GetType(EditWindow).GetField("mv内容変更", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(w, False)
         Pick(j)
         Pick(i)
+        Assert.False(gvControl(j).Ketakugiri)
         Assert.Equal(steps, gvControlRirekiCnt)
         Assert.False(GetType(EditWindow).GetField("mv内容変更", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(w))
     End Sub
