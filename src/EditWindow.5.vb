@@ -398,8 +398,9 @@ Partial Public Class EditWindow
     End Sub
 
     Private Sub chkKetakugiri_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKetakugiri.CheckedChanged
-        ' An Index of -1 means no current item, so the handler returns before indexing gvControl.
-        If mvCurControl.Index = -1 Then Exit Sub
+        ' An Index of -1 means no current item, so the handler returns before indexing gvControl;
+        ' with change events off the panel is only showing the item's own value.
+        If mvCurControl.Index = -1 Or mvChangeEvent = False Then Exit Sub
         If gvControl(mvCurControl.Index).t = 1 Then '固定文字
             mv内容変更 = True
             gvControl(mvCurControl.Index).Ketakugiri = chkKetakugiri.Checked
