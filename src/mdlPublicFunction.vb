@@ -4616,7 +4616,7 @@ ErrorHandler:
             dt(i) = mdlPublicFunction.gfStrMid(vs, i + 1, 1)
         Next
 
-        tx = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ-･$/+%"
+        tx = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ-. $/+%"
 
         'データを１文字ごと切り出してテーブルと照合
         For i = 0 To UBound(dt)

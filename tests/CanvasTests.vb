@@ -131,7 +131,9 @@ Public Class CanvasTests
 
     <Fact>
     Public Sub BarcodesClickedAreReadableWithTheirCheckDigits()
+        ' Code 39: the digits sum to 42, the last place of the modulus-43 table
         Tool(4)
+        f.txtBarCode.Text = "4902102072618"
         Mouse("Down", Pt(440, 300))
         Mouse("Up", Pt(440, 300))
         ' JAN: a sum ending in 0 gives the check digit 0
@@ -144,7 +146,7 @@ Public Class CanvasTests
         Assert.Equal(4S, gvControl(0).t)
         Assert.Equal(gvControl(0).x0 + gvControl(0).w, gvControl(0).waku_x1)
         Dim read As String() = Decode()
-        Assert.Contains("12345678-", read)
+        Assert.Contains("4902102072618%", read)
         Assert.Contains("4900000000030", read)
     End Sub
 
