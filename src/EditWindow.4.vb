@@ -767,7 +767,8 @@ Partial Public Class EditWindow
             g.DrawLine(Pens.Black, 0, 0, bw * zoom, bh * zoom)
             g.DrawLine(Pens.Black, bw * zoom, 0, 0, bh * zoom)
         Else
-            Dim wr As New ZXing.BarcodeWriter
+            ' 既定の Options (幅・高さ 100) では 100 未満のモジュールが画像の一部にしかならない
+            Dim wr As New ZXing.BarcodeWriter With {.Options = New ZXing.Common.EncodingOptions}
             Using img As Bitmap = wr.Write(bm)
                 g.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
                 g.PixelOffsetMode = Drawing2D.PixelOffsetMode.Half

@@ -148,16 +148,21 @@ Public Class CanvasTests
         Dim read As String() = Decode()
         Assert.Contains("4902102072618%", read)
         Assert.Contains("4900000000030", read)
+        ' the JAN's 95 modules reach the end of its frame
+        Assert.True(Dark(gvControl(1).waku_x1 - 1, gvControl(1).y0 + 4))
     End Sub
 
     <Fact>
-    Public Sub QRCodeClickedIsReadable()
+    Public Sub QRCodeClickedIsReadableAndFillsItsFrame()
         Tool(5)
         Mouse("Down", Pt(440, 400))
         Mouse("Up", Pt(440, 400))
 
         Assert.Equal(5S, gvControl(0).t)
         Assert.Contains("1234567890", Decode())
+        ' the finder patterns' outer corners lie on the frame's corners, and nothing is drawn past it
+        Dim c As ControlType = gvControl(0)
+        Assert.Equal({True, True, True, False, False}, {Dark(c.waku_x0, c.waku_y0), Dark(c.waku_x1 - 1, c.waku_y0), Dark(c.waku_x0, c.waku_y1 - 1), Dark(c.waku_x1, c.waku_y0), Dark(c.waku_x0, c.waku_y1)})
     End Sub
 
     <Fact>
