@@ -126,7 +126,8 @@ Partial Public Class EditWindow
         pd.DefaultPageSettings.PaperSize = New Printing.PaperSize(gvLabelInfo.PaperName, CInt(gvLabelInfo.LabelWidthmm * gcMilliToPrtG), CInt(gvLabelInfo.LabelHeightmm * gcMilliToPrtG))
         AddHandler pd.BeginPrint, Sub() p = 0
         AddHandler pd.PrintPage, Sub(s As Object, e As Printing.PrintPageEventArgs)
-                                     ' キャンバスはラベルの2倍で、ラベルの左上が (LabelpixL, LabelpixT)
+                                     ' キャンバスはラベルの2倍で、ラベルの左上が (LabelpixL, LabelpixT)。Mono ではページの Graphics に前のページの変換が残る
+                                     e.Graphics.ResetTransform()
                                      e.Graphics.TranslateTransform(-gvLabelInfo.LabelpixL * zoom, -gvLabelInfo.LabelpixT * zoom)
                                      Call Rtnラベル描画(e.Graphics, zoom, True, rows(p))
                                      p = p + 1

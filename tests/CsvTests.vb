@@ -15,15 +15,15 @@ Public Class CsvTests
         gsSetラベルサイズ("LabelPrinter")
     End Sub
 
-    ''' <summary>A data file of 3 rows and 3 columns, cell (r, c) = "RrCc"; .xlsx written with ClosedXML.</summary>
+    ''' <summary>A data file of 4 rows and 3 columns, cell (r, c) = "RrCc"; .xlsx written with ClosedXML.</summary>
     Private Function DataFile(ByVal ext As String) As String
         Dim f As String = Path.Combine(dir, "data." & ext)
         If ext = "csv" Then
-            File.WriteAllLines(f, {"R1C1,R1C2,R1C3", "R2C1,R2C2,R2C3", "R3C1,R3C2,R3C3"})
+            File.WriteAllLines(f, {"R1C1,R1C2,R1C3", "R2C1,R2C2,R2C3", "R3C1,R3C2,R3C3", "R4C1,R4C2,R4C3"})
         Else
             Using wb As New ClosedXML.Excel.XLWorkbook()
                 Dim ws As ClosedXML.Excel.IXLWorksheet = wb.Worksheets.Add("Sheet1")
-                For r As Integer = 1 To 3
+                For r As Integer = 1 To 4
                     For c As Integer = 1 To 3
                         ws.Cell(r, c).Value = "R" & r & "C" & c
                     Next
@@ -67,7 +67,7 @@ Public Class CsvTests
         CallPrivate(f, "DataGridviewEx1_CellClick", f.DataGridviewEx1, New DataGridViewCellEventArgs(col, 0))
     End Sub
 
-    ' A text, a barcode and a QR item bound to columns 1-3 in CSVSettei, rows 2-3 picked: one label per row, each item
+    ' A text, a barcode and a QR item bound to columns 1-3 in CSVSettei, rows 2-4 picked: one page per row, each item
     ' taking its column of that row.
     <Theory>
     <InlineData("csv")>
@@ -81,19 +81,19 @@ Public Class CsvTests
                                                 Bind(f, k, k)
                                             Next
                                             CallPrivate(f, "PrintHani_Enter", f.PrintHani, EventArgs.Empty)
-                                            f.PrintHani.Text = "2-3"
+                                            f.PrintHani.Text = "2-4"
                                             CallPrivate(f, "CSVSettei_KeyDown", f, New KeyEventArgs(gvFuncKeyCode(0)))
                                             Return True
                                         End Function)
 
-        Dim pages As Integer = PrintTests.PrintButton(w).Pages
+        Dim texts As String() = PrintTests.PrintButton(w).Texts
 
-        Assert.Equal(2, pages)
+        Assert.Equal({"R2C1", "R3C1", "R4C1"}, texts)
         Assert.EndsWith("data." & ext, w.lblCSVFile.Text)
-        Assert.Equal({0S, 1S, 1S}, gv印刷行数.Take(3).ToArray())
+        Assert.Equal({0S, 1S, 1S, 1S}, gv印刷行数.Take(4).ToArray())
         For k As Integer = 0 To 2
             Assert.Equal(k + 1, gvControl(items(k)).Retsusu)
-            For r As Integer = 1 To 2
+            For r As Integer = 1 To 3
                 Assert.Equal("R" & (r + 1) & "C" & (k + 1), gvCSVData(gvControl(items(k)).Retsusu - 1, r))
             Next
         Next
@@ -147,7 +147,7 @@ Public Class CsvTests
 
         CallPrivate(w, "picPrint_Click", w.picPrint, EventArgs.Empty)
 
-        Assert.Equal({"1 R1C2 4", "2 R2C2 4", "3 R3C2 4"}, listed.Where(Function(x) x.Trim() <> "").ToArray())
+        Assert.Equal({"1 R1C2 4", "2 R2C2 4", "3 R3C2 4", "4 R4C2 4"}, listed.Where(Function(x) x.Trim() <> "").ToArray())
         Assert.Equal(1, gvControl(i).Retsusu)
     End Sub
 End Class

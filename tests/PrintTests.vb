@@ -44,10 +44,10 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
-    ''' The print button, as its click calls it, and the PDF cups-pdf writes for the job: its page count and the first
-    ''' page's size in mm.
+    ''' The print button, as its click calls it, and the PDF cups-pdf writes for the job: each page's text (pdftotext)
+    ''' and the first page's size in mm.
     ''' </summary>
-    Friend Shared Function PrintButton(ByVal w As EditWindow) As (Pages As Integer, W As Double, H As Double)
+    Friend Shared Function PrintButton(ByVal w As EditWindow) As (Texts As String(), W As Double, H As Double)
         Dim start As Date = Date.Now
         CallPrivate(w, "picPrint_Click", w.picPrint, EventArgs.Empty)
         Dim dirs() As String = {Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF"), "/var/spool/cups-pdf/ANONYMOUS"}
@@ -58,7 +58,8 @@ Public Class PrintTests
                     If f.LastWriteTime >= start.AddSeconds(-1) AndAlso Date.Now - f.LastWriteTime > TimeSpan.FromSeconds(1) Then
                         Dim s As String = Text.Encoding.ASCII.GetString(File.ReadAllBytes(f.FullName))
                         Dim m As Match = Regex.Match(s, "/MediaBox\s*\[\s*0 0 ([\d.]+) ([\d.]+)")
-                        Return (Regex.Matches(s, "/Type\s*/Page(?!s)").Count, CDbl(m.Groups(1).Value) / 72 * 25.4, CDbl(m.Groups(2).Value) / 72 * 25.4)
+                        Dim texts = Enumerable.Range(1, Regex.Matches(s, "/Type\s*/Page(?!s)").Count).Select(Function(n) Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", $"-f {n} -l {n} ""{f.FullName}"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Trim())
+                        Return (texts.ToArray(), CDbl(m.Groups(1).Value) / 72 * 25.4, CDbl(m.Groups(2).Value) / 72 * 25.4)
                     End If
                 Next
             Next
@@ -67,7 +68,7 @@ Public Class PrintTests
     End Function
 
     ' A label with each kind of object, 2 copies, through the print button and wndPrevSelect's 印刷 key; the printer
-    ' saved last is no longer installed, so the dialog offers the installed one.
+    ' saved last is no longer installed, so the dialog offers the installed one. Each copy is drawn on its page whole.
     <Fact>
     Public Sub PrintButton_PrintsEachCopyOnALabelSizedPage()
         gsSetラベルサイズ("LabelPrinter")
@@ -88,7 +89,7 @@ Public Class PrintTests
         Dim pdf = PrintButton(w)
 
         Assert.Equal("LabelPrinter", gvDeviceName)
-        Assert.Equal(2, pdf.Pages)
+        Assert.Equal({"ABC", "ABC"}, pdf.Texts)
         Assert.InRange(pdf.W, gvLabelInfo.LabelWidthmm - 1, gvLabelInfo.LabelWidthmm + 1)
         Assert.InRange(pdf.H, gvLabelInfo.LabelHeightmm - 1, gvLabelInfo.LabelHeightmm + 1)
     End Sub
