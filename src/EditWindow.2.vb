@@ -81,6 +81,7 @@ Partial Public Class EditWindow
                 pd.Print()
             End Using
         End If
+        mvChangeEvent = True
     End Sub
 
     Private Function pfCSV項目あり() As Boolean
@@ -148,6 +149,7 @@ Partial Public Class EditWindow
     Private Sub btnCSVSelect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCSVSelect.Click
         If ReadData() = False Then Exit Sub
         Call RtnCSVファイル選択()
+        mvChangeEvent = True
     End Sub
 
     ''' <summary>

@@ -424,6 +424,7 @@ Partial Public Class EditWindow
             If gvControl(i).t = 1 And gvControl(i).Propo Then Call Set文字情報(i, CInt(gvControl(i).x0), CInt(gvControl(i).y0), -1)
         Next
         Call Rtn再描画()
+        mvChangeEvent = True
     End Sub
 
     ''' <summary>

@@ -168,6 +168,25 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Panels_StayLiveAfterTheSymbolPrintAndDataDialogs()
+        Dim i As Short = AddText(100, 100)
+        Pick(i)
+        OnDialog(Of wndKigou)(Sub(f) f.Close())
+        Click(w.btnKigou)
+        Click(w.chkFontStyle_0)
+        OnDialog(Of wndPrevSelect)(Sub(f) f.Close())
+        Click(w.picPrint)
+        Click(w.chkFontStyle_1)
+        OnDialog(Of CSVImport)(Sub(f) f.Close())
+        Click(w.btnCSVSelect)
+        Click(w.chkFontStyle_2)
+
+        Assert.True(gvControl(i).FontBold)
+        Assert.True(gvControl(i).FontUnderLine)
+        Assert.True(gvControl(i).FontItalic)
+    End Sub
+
+    <Fact>
     Public Sub LineAndBoxPanel_LengthMovesTheEndWidthAndFill()
         Dim l As Short = Add(2, 100, 100, 180, 160)
         Dim r As Short = Add(3, 200, 200, 300, 260)
