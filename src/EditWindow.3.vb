@@ -994,10 +994,12 @@ gtrapEnd:
         Select Case e.KeyCode
             Case gvFuncKeyCode(0)
                 ' 印刷
+                e.Handled = True
                 Call InvokeOnClick(picPrint, EventArgs.Empty)
                 Exit Sub
             Case gvFuncKeyCode(11)
                 ' 終了
+                e.Handled = True
                 Me.Close()
                 Exit Sub
         End Select

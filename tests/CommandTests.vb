@@ -286,4 +286,24 @@ Public Class CommandTests
         Assert.Equal(New Short() {0, 1}, gvObjectOrder.Take(2).ToArray())
         Assert.Equal(200.0!, gvControl(1).x0)
     End Sub
+
+    ' F1 on the canvas prints once: the key reaches the canvas's focus holder, a combo box that hands it on to its
+    ' inner text box, and each of the two shows it to the form first
+    <Fact>
+    Public Sub F1OnTheCanvas_OpensThePrintDialogOnce()
+        Dim shown As New List(Of Form)
+        Dim tm As New Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.OfType(Of wndPrevSelect).Where(Function(x) x.Visible And Not shown.Contains(x)).ToArray()
+                                    shown.Add(f)
+                                    f.Close()
+                                Next
+                            End Sub
+        tm.Start()
+        ' WM_KEYDOWN, as X's key press comes to the focused control
+        CallPrivate(w.dummyobject, "WndProc", Message.Create(w.dummyobject.Handle, &H100, New IntPtr(Keys.F1), IntPtr.Zero))
+        tm.Stop()
+
+        Assert.Equal(1, shown.Count)
+    End Sub
 End Class
