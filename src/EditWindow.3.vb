@@ -322,6 +322,7 @@ gtrapEnd:
 
         gvControlCnt = 0
 
+        mvCurControl.Initialize()
         mvCurControl.Index = -1
         mvCurControl.OverIdx = -1
         mvCurControl.MouseDownF = False

@@ -217,6 +217,20 @@ Public Class CommandTests
     End Sub
 
     <Fact>
+    Public Sub Delete_LeavesNothingSelected()
+        Dim sel As Integer = Color.FromArgb(160, 160, 0).ToArgb()
+        Add(New ControlType With {.Meisyo = "四角", .t = 3, .x0 = 240, .y0 = 160, .x1 = 320, .y1 = 200, .Kaiten = 1})
+        Save("枠.mve")
+        CallPrivate(w, "ps選択", 0S)
+
+        Menu("ToolStripMenuItem_Delete")
+
+        ' the new label's canvas has no selection frame (its colour) where the box was
+        Dim b As Bitmap = F("mvCanvas")
+        Assert.False(Enumerable.Range(0, b.Width * b.Height).Any(Function(p) b.GetPixel(p Mod b.Width, p \ b.Width).ToArgb() = sel))
+    End Sub
+
+    <Fact>
     Public Sub SavePrompt_SaveDiscardCancel()
         Add(New ControlType With {.Meisyo = "文字", .t = 1, .Text = "前"})
         Dim no As String = Save("確認.mve")
