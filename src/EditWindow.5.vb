@@ -239,6 +239,11 @@ Partial Public Class EditWindow
         End Select
     End Sub
 
+    Private Sub txtMoji_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtMoji.KeyDown
+        ' 複数行の欄: Enter は改行、Ctrl+Enter で次の欄へ
+        If e.KeyCode = Keys.Enter And e.Control Then SendKeys.SendWait("{TAB}")
+    End Sub
+
     Private Sub cmbFontSize_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles cmbFontSize.KeyDown
         If e.KeyCode = Keys.Enter Then SendKeys.SendWait("{TAB}")
     End Sub
