@@ -2011,7 +2011,7 @@ Partial Class EditWindow
         Me.lblFileName.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.lblFileName.Location = New System.Drawing.Point(293, 31)
         Me.lblFileName.Name = "lblFileName"
-        Me.lblFileName.Size = New System.Drawing.Size(453, 15)
+        Me.lblFileName.Size = New System.Drawing.Size(453, 19)
         Me.lblFileName.TabIndex = 444
         '
         'LabelEx2
