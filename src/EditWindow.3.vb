@@ -322,6 +322,7 @@ gtrapEnd:
 
         gvControlCnt = 0
 
+        mvCurControl.Initialize()
         mvCurControl.Index = -1
         mvCurControl.OverIdx = -1
         mvCurControl.MouseDownF = False
@@ -994,10 +995,12 @@ gtrapEnd:
         Select Case e.KeyCode
             Case gvFuncKeyCode(0)
                 ' 印刷
+                e.Handled = True
                 Call InvokeOnClick(picPrint, EventArgs.Empty)
                 Exit Sub
             Case gvFuncKeyCode(11)
                 ' 終了
+                e.Handled = True
                 Me.Close()
                 Exit Sub
         End Select

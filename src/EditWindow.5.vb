@@ -503,6 +503,11 @@ Partial Public Class EditWindow
         End Select
     End Sub
 
+    Private Sub txtMoji_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtMoji.KeyDown
+        ' 複数行の欄: Enter は改行、Ctrl+Enter で次の欄へ
+        If e.KeyCode = Keys.Enter And e.Control Then SendKeys.SendWait("{TAB}")
+    End Sub
+
     Private Sub cmbFontSize_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles cmbFontSize.KeyDown
         If e.KeyCode = Keys.Enter Then SendKeys.SendWait("{TAB}")
     End Sub
@@ -688,6 +693,7 @@ Partial Public Class EditWindow
             If gvControl(i).t = 1 And gvControl(i).Propo Then Call Set文字情報(i, CInt(gvControl(i).x0), CInt(gvControl(i).y0), -1)
         Next
         Call Rtn再描画()
+        mvChangeEvent = True
     End Sub
 
     ''' <summary>

@@ -225,6 +225,20 @@ Public Class CommandTests
     End Sub
 
     <Fact>
+    Public Sub Delete_LeavesNothingSelected()
+        Dim sel As Integer = Color.FromArgb(160, 160, 0).ToArgb()
+        Add(New ControlType With {.Meisyo = "四角", .t = 3, .x0 = 240, .y0 = 160, .x1 = 320, .y1 = 200, .Kaiten = 1})
+        Save("枠.mve")
+        CallPrivate(w, "ps選択", 0S)
+
+        Menu("ToolStripMenuItem_Delete")
+
+        ' the new label's canvas has no selection frame (its colour) where the box was
+        Dim b As Bitmap = F("mvCanvas")
+        Assert.False(Enumerable.Range(0, b.Width * b.Height).Any(Function(p) b.GetPixel(p Mod b.Width, p \ b.Width).ToArgb() = sel))
+    End Sub
+
+    <Fact>
     Public Sub SavePrompt_SaveDiscardCancel()
         Add(New ControlType With {.Meisyo = "文字", .t = 1, .Text = "前"})
         Dim no As String = Save("確認.mve")
@@ -293,5 +307,25 @@ Public Class CommandTests
         Assert.Equal(2, CInt(gvControlCnt))
         Assert.Equal(New Short() {0, 1}, gvObjectOrder.Take(2).ToArray())
         Assert.Equal(200.0!, gvControl(1).x0)
+    End Sub
+
+    ' F1 on the canvas prints once: the key reaches the canvas's focus holder, a combo box that hands it on to its
+    ' inner text box, and each of the two shows it to the form first
+    <Fact>
+    Public Sub F1OnTheCanvas_OpensThePrintDialogOnce()
+        Dim shown As New List(Of Form)
+        Dim tm As New Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.OfType(Of wndPrevSelect).Where(Function(x) x.Visible And Not shown.Contains(x)).ToArray()
+                                    shown.Add(f)
+                                    f.Close()
+                                Next
+                            End Sub
+        tm.Start()
+        ' WM_KEYDOWN, as X's key press comes to the focused control
+        CallPrivate(w.dummyobject, "WndProc", Message.Create(w.dummyobject.Handle, &H100, New IntPtr(Keys.F1), IntPtr.Zero))
+        tm.Stop()
+
+        Assert.Equal(1, shown.Count)
     End Sub
 End Class
