@@ -566,6 +566,7 @@ gtrapEnd:
         On Error GoTo gtrapEnd
 
         Call ReadData()
+        mvChangeEvent = True
 
         If mode = 0 Or mvFilePath = "" Then
             sfd = New SaveFileDialog

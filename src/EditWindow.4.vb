@@ -684,6 +684,8 @@ Partial Public Class EditWindow
         Dim k As Short
 
         If s Is Nothing Then s = ""
+        ' Mono の複数行 TextBox は改行を vbLf で返す: 行は vbCrLf で分ける
+        s = s.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
         If c.Propo Then s = pf記号半角(s)
         If c.Ketakugiri Then
             ' gfGet改行桁区切り は最後の行にも改行を付ける
@@ -1120,7 +1122,7 @@ Partial Public Class EditWindow
             PictureBox1.Cursor = Cursors.Default
         End If
         mvCurControl.OverIdx = -1
-        Call SetControlSettei(idx, -1)
+        Call SetControlSettei(If(mvCurControl.Index = -1, idx, gvControl(mvCurControl.Index).t), mvCurControl.Index)
         ' Load の最後にも通るので、最初の MouseMove の前にキャンバスができる
         Call Rtn再描画()
     End Sub

@@ -504,8 +504,8 @@ Partial Public Class EditWindow
     End Sub
 
     Private Sub txtMoji_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtMoji.KeyDown
-        ' 複数行の欄: Enter は改行、Ctrl+Enter で次の欄へ
-        If e.KeyCode = Keys.Enter And e.Control Then SendKeys.SendWait("{TAB}")
+        ' 複数行の欄: Enter は改行、Ctrl+Enter で次の欄へ (SendWait は待つ間に Enter の文字を欄へ通すので Send)
+        If e.KeyCode = Keys.Enter And e.Control Then e.SuppressKeyPress = True : SendKeys.Send("{TAB}")
     End Sub
 
     Private Sub cmbFontSize_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles cmbFontSize.KeyDown

@@ -270,6 +270,20 @@ Public Class CommandTests
     End Sub
 
     <Fact>
+    Public Sub Save_KeepsTheSelectedTextsPanelLive()
+        Add(New ControlType With {.Meisyo = "文字", .t = 1, .x0 = 40, .y0 = 40, .Kaiten = 1, .Text = "前"})
+        Save("選択.mve")
+        CallPrivate(w, "ps選択", 0S)
+        CallPrivate(w, "SetControlSettei", 1S, 0S)
+
+        Menu("ToolStripMenuItem_Save")
+        w.cmbKaitenFont.SelectedIndex = 1
+
+        Assert.True(w.grpFont.Enabled)
+        Assert.Equal(2S, gvControl(0).Kaiten)
+    End Sub
+
+    <Fact>
     Public Sub ContextMenu_CopyPasteDeleteAndOrder()
         Dim pick = Sub(ByVal idx() As Short)
                        Dim c As ValueType = F("mvCurControl")

@@ -147,6 +147,27 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub TextPanel_EachLineTypedIsMeasuredAndSpaced()
+        Dim i As Short = AddText(100, 100)
+        Pick(i)
+        Dim one As Single = gvControl(i).h
+        ' Mono's multi-line box gives its line breaks as vbLf
+        Input(w.txtMoji, "Beta" & vbLf & "Line2")
+        Assert.InRange(gvControl(i).h, 2 * one - 0.5!, 2 * one + 0.5!)
+        ' 1 mm (8 dots) between the lines
+        w.cmbKaigyoryo.SelectedIndex = 2
+        Assert.InRange(gvControl(i).h, 2 * one + 7.5!, 2 * one + 8.5!)
+
+        ' Ctrl+Enter goes on to the next box: its character, queued behind its key down as X sends them, is not typed
+        Dim post As Reflection.MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethods(Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).First(Function(m) m.Name = "PostMessage" And m.GetParameters().Length = 4)
+        w.txtMoji.Focus()
+        post.Invoke(Nothing, {w.txtMoji.Handle, [Enum].ToObject(post.GetParameters()(1).ParameterType, &H102), New IntPtr(13), IntPtr.Zero})
+        CallPrivate(w.txtMoji, "WndProc", Message.Create(w.txtMoji.Handle, &H100, New IntPtr(Keys.Enter Or Keys.Control), IntPtr.Zero))
+        Application.DoEvents()
+        Assert.Equal("Beta" & vbLf & "Line2", w.txtMoji.Text)
+    End Sub
+
+    <Fact>
     Public Sub SpecialSymbols_AreDrawnHalfWidthAsTheSymbolSettingSays()
         Dim i As Short = AddText(100, 100)
         Pick(i)
