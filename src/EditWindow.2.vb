@@ -101,8 +101,6 @@ Partial Public Class EditWindow
         Dim rows As New List(Of Integer)
         Dim p As Integer = 0
         Dim i As Integer
-        ' ドット → mm → 1/100 インチ (印刷の Graphics の単位)
-        Dim zoom As Single = gcPixToMilli * gcMilliToPrtG
 
         If pfCSV項目あり() Then
             ' gv印刷行数 の最後の1つはデータの行ではない
@@ -127,10 +125,13 @@ Partial Public Class EditWindow
         pd.DefaultPageSettings.PaperSize = New Printing.PaperSize(gvLabelInfo.PaperName, CInt(gvLabelInfo.LabelWidthmm * gcMilliToPrtG), CInt(gvLabelInfo.LabelHeightmm * gcMilliToPrtG))
         AddHandler pd.BeginPrint, Sub() p = 0
         AddHandler pd.PrintPage, Sub(s As Object, e As Printing.PrintPageEventArgs)
-                                     ' キャンバスはラベルの2倍で、ラベルの左上が (LabelpixL, LabelpixT)。Mono ではページの Graphics に前のページの変換が残る
-                                     e.Graphics.ResetTransform()
-                                     e.Graphics.TranslateTransform(-gvLabelInfo.LabelpixL * zoom, -gvLabelInfo.LabelpixT * zoom)
-                                     Call Rtnラベル描画(e.Graphics, zoom, True, rows(p))
+                                     ' ラベルはキャンバスと同じドット (zoom 1) の画像に描いてから、ラベルの大きさ (1/100 インチ) でページに置く:
+                                     ' libgdiplus は印刷のページの文字に PageUnit を使わない。キャンバスはラベルの2倍で、ラベルの左上が (LabelpixL, LabelpixT)
+                                     Using bmp As New Bitmap(CInt(gvLabelInfo.LabelWidthpix), CInt(gvLabelInfo.LabelHeightpix)), g As Graphics = Graphics.FromImage(bmp)
+                                         g.TranslateTransform(-gvLabelInfo.LabelpixL, -gvLabelInfo.LabelpixT)
+                                         Call Rtnラベル描画(g, 1, True, rows(p))
+                                         e.Graphics.DrawImage(bmp, 0, 0, gvLabelInfo.LabelWidthmm * gcMilliToPrtG, gvLabelInfo.LabelHeightmm * gcMilliToPrtG)
+                                     End Using
                                      p = p + 1
                                      e.HasMorePages = p < rows.Count
                                  End Sub

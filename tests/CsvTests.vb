@@ -73,7 +73,7 @@ Public Class CsvTests
     End Sub
 
     ' A text, a barcode and a QR item bound to columns 1-3 in CSVSettei, rows 2-4 picked: one page per row, each item
-    ' taking its column of that row, the text's Japanese values as the file holds them.
+    ' taking its column of that row.
     <Theory>
     <InlineData("csv")>
     <InlineData("xlsx")>
@@ -91,9 +91,10 @@ Public Class CsvTests
                                             Return True
                                         End Function)
 
-        Dim texts As String() = PrintTests.PrintButton(w).Texts
+        Dim pages As Bitmap() = PrintTests.PrintButton(w).Pages
 
-        Assert.Equal({Cell(2, 1), Cell(3, 1), Cell(4, 1)}, texts)
+        ' the barcodes (Code 39) end in their check characters
+        Assert.Equal({"R2C20 R2C3", "R3C21 R3C3", "R4C22 R4C3"}, pages.Select(AddressOf PrintTests.Symbols))
         Assert.EndsWith("data." & ext, w.lblCSVFile.Text)
         Assert.Equal({0S, 1S, 1S, 1S}, gv印刷行数.Take(4).ToArray())
         For k As Integer = 0 To 2

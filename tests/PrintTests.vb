@@ -44,10 +44,10 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
-    ''' The print button, as its click calls it, and the PDF cups-pdf writes for the job: each page's text (pdftotext)
-    ''' and the first page's size in mm.
+    ''' The print button, as its click calls it, and the PDF cups-pdf writes for the job: each page as pdftoppm renders it
+    ''' at the canvas's 8 dots per mm (the mm of gcMilliToPrtG, so a dot is a pixel), and the first page's size in mm.
     ''' </summary>
-    Friend Shared Function PrintButton(ByVal w As EditWindow) As (Texts As String(), W As Double, H As Double)
+    Friend Shared Function PrintButton(ByVal w As EditWindow) As (Pages As Bitmap(), W As Double, H As Double)
         Dim start As Date = Date.Now
         CallPrivate(w, "picPrint_Click", w.picPrint, EventArgs.Empty)
         Dim dirs() As String = {Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF"), "/var/spool/cups-pdf/ANONYMOUS"}
@@ -58,13 +58,30 @@ Public Class PrintTests
                     If f.LastWriteTime >= start.AddSeconds(-1) AndAlso Date.Now - f.LastWriteTime > TimeSpan.FromSeconds(1) Then
                         Dim s As String = Text.Encoding.ASCII.GetString(File.ReadAllBytes(f.FullName))
                         Dim m As Match = Regex.Match(s, "/MediaBox\s*\[\s*0 0 ([\d.]+) ([\d.]+)")
-                        Dim texts = Enumerable.Range(1, Regex.Matches(s, "/Type\s*/Page(?!s)").Count).Select(Function(n) Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", $"-f {n} -l {n} ""{f.FullName}"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Trim())
-                        Return (texts.ToArray(), CDbl(m.Groups(1).Value) / 72 * 25.4, CDbl(m.Groups(2).Value) / 72 * 25.4)
+                        Dim png As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+                        Dim pages = Enumerable.Range(1, Regex.Matches(s, "/Type\s*/Page(?!s)").Count).Select(Function(n)
+                                                                                                                 Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftoppm", $"-r {800 / gcMilliToPrtG} -f {n} -l {n} -singlefile -png ""{f.FullName}"" ""{png}{n}""") With {.UseShellExecute = False}).WaitForExit()
+                                                                                                                 Return New Bitmap($"{png}{n}.png")
+                                                                                                             End Function)
+                        Return (pages.ToArray(), CDbl(m.Groups(1).Value) / 72 * 25.4, CDbl(m.Groups(2).Value) / 72 * 25.4)
                     End If
                 Next
             Next
         Next
         Throw New TimeoutException("no PDF from the LabelPrinter queue")
+    End Function
+
+    ''' <summary>The barcodes and QR codes ZXing reads on a printed page, sorted.</summary>
+    Friend Shared Function Symbols(ByVal page As Bitmap) As String
+        Dim r As New ZXing.BarcodeReader
+        r.Options.TryHarder = True
+        Return String.Join(" ", If(r.DecodeMultiple(page), {}).Select(Function(x) x.Text).OrderBy(Function(x) x))
+    End Function
+
+    ''' <summary>The rows of rectangle r of a picture from its first to its last with a dark pixel.</summary>
+    Private Shared Function InkHeight(ByVal bmp As Bitmap, ByVal r As Rectangle) As Integer
+        Dim rows() As Integer = Enumerable.Range(r.Top, r.Height).Where(Function(y) Enumerable.Range(r.Left, r.Width).Any(Function(x) bmp.GetPixel(x, y).GetBrightness() < 0.5)).ToArray()
+        Return rows.Last() - rows.First() + 1
     End Function
 
     ' A label with each kind of object, 2 copies, through the print button and wndPrevSelect's 印刷 key; the printer
@@ -89,9 +106,31 @@ Public Class PrintTests
         Dim pdf = PrintButton(w)
 
         Assert.Equal("LabelPrinter", gvDeviceName)
-        Assert.Equal({"ABC", "ABC"}, pdf.Texts)
+        ' Code 39 with its check character F, and the QR code
+        Assert.Equal({"12345F ABC", "12345F ABC"}, pdf.Pages.Select(AddressOf Symbols))
         Assert.InRange(pdf.W, gvLabelInfo.LabelWidthmm - 1, gvLabelInfo.LabelWidthmm + 1)
         Assert.InRange(pdf.H, gvLabelInfo.LabelHeightmm - 1, gvLabelInfo.LabelHeightmm + 1)
+    End Sub
+
+    ' A text of two lines 4 mm apart (改行量) prints as high as the canvas shows it: its letters, line pitch and gap.
+    <Fact>
+    Public Sub PrintButton_PrintsATextAsHighAsTheCanvasShowsIt()
+        gsSetラベルサイズ("LabelPrinter")
+        Dim L As Single = gvLabelInfo.LabelpixL
+        Dim T As Single = gvLabelInfo.LabelpixT
+        Dim i As Short = Add(1, L + 40, T + 40, L + 400, T + 240)
+        gvControl(i).Text = "Beta" & vbCrLf & "Two"
+        gvControl(i).Kaigyoryo = 7
+        CallPrivate(w, "Rtn再描画")
+        Dim canvas As Bitmap = GetType(EditWindow).GetField("mvCanvas", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(w)
+        Answer(Of wndPrevSelect)(Function(f)
+                                     CallPrivate(f, "wndPrevSelect_KeyDown", f, New KeyEventArgs(gvFuncKeyCode(0)))
+                                     Return True
+                                 End Function)
+
+        Dim page As Bitmap = PrintButton(w).Pages(0)
+
+        Assert.InRange(InkHeight(page, New Rectangle(20, 20, 400, 300)) / InkHeight(canvas, New Rectangle(L + 20, T + 20, 400, 300)), 0.98, 1.02)
     End Sub
 
     ' lbc64.exe /P "<paper>" answers the size of the printer's default paper as the installed printers list it.
