@@ -33,16 +33,21 @@ Friend Module TestSetup
     End Sub
 
     Private Sub AnswerMessageBoxes(ByVal state As Object)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If f.GetType().Name.Contains("MessageBox") AndAlso f.IsHandleCreated Then
-                f.BeginInvoke(Sub()
-                                  Messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                                  f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
-                              End Sub)
-            End If
-            ' EditWindow's first screen is closed without a choice: the editor stays as its Load set it.
-            If TypeOf f Is wndSyokai AndAlso f.IsHandleCreated Then f.BeginInvoke(Sub() f.Close())
-        Next
+        ' This timer's thread reads the forms while theirs opens and closes them: a tick that loses the race leaves it to
+        ' the next (InvalidOperationException, ObjectDisposedException).
+        Try
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                If f.GetType().Name.Contains("MessageBox") AndAlso f.IsHandleCreated Then
+                    f.BeginInvoke(Sub()
+                                      Messages.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                      f.Controls.OfType(Of Button).OrderBy(Function(b) b.Left).First().PerformClick()
+                                  End Sub)
+                End If
+                ' EditWindow's first screen is closed without a choice: the editor stays as its Load set it.
+                If TypeOf f Is wndSyokai AndAlso f.IsHandleCreated Then f.BeginInvoke(Sub() f.Close())
+            Next
+        Catch ex As InvalidOperationException
+        End Try
     End Sub
 
     ''' <summary>
