@@ -262,7 +262,7 @@ Friend Class BBaseDirectory2
 
         Else
 
-            chkAddBK.CheckState = mvUseBackPath2
+            chkAddBK.CheckState = If(mvUseBackPath2 <> 0, System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked)
 
             'iniファイルから読み込み
             buf(0) = mvBackupPath2
