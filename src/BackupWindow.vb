@@ -108,6 +108,7 @@ DBFileCopyErr:
 
     Private Sub DataBackUp()
         Dim lvRtn As Boolean
+        Dim lvRtn2 As Boolean
         Dim rs As New Recordset
         Dim lvSqlstr As String
         Dim infAutoBakDir2 As Short
@@ -140,7 +141,7 @@ DBFileCopyErr:
 
         ' Stays 0 when the システム table has no row, so only the first destination is used.
         If infAutoBakDir2 = 1 Then
-            lvRtn = DBFileCopy(1)
+            lvRtn2 = DBFileCopy(1)
         End If
 
         If gcDatabaseType = 1 Then
@@ -151,9 +152,9 @@ DBFileCopyErr:
 
         ' Pruning runs after the database is reopened because DeleteFile reads settings and the
         ' work table through the open connections.
-        Call DeleteFile(0)
+        If lvRtn Then Call DeleteFile(0)
 
-        If infAutoBakDir2 = 1 Then
+        If infAutoBakDir2 = 1 AndAlso lvRtn2 Then
             Call DeleteFile(1)
         End If
 
@@ -179,7 +180,7 @@ DBFileCopyErr:
             End If
             .Close()
         End With
-        rs = New Recordset
+        rs = Nothing
 
         ' The work table serves as a sort buffer for the folder names found below.
         Rtn = "DELETE FROM W_ファイル名"
@@ -206,6 +207,7 @@ DBFileCopyErr:
         ' and five folders, the two lowest-sorting go. With BackupSu 0 or no settings row, every
         ' matching folder is deleted.
         lvSqlStr = "SELECT * FROM W_ファイル名 ORDER BY FileName DESC"
+        rs = New Recordset
         rs.Open(lvSqlStr, gvConnectW, CursorTypeEnum.adOpenUnspecified, LockTypeEnum.adLockUnspecified)
 
         With rs
@@ -283,6 +285,8 @@ DB_ERR:
     End Sub
 
     Private Sub Timer1_Tick(eventSender As System.Object, eventArgs As System.EventArgs) Handles Timer1.Tick
+
+        Timer1.Enabled = False
 
         Call DataBackUp()
 
