@@ -101,40 +101,41 @@ Public Class CSVSettei
                     ' workbook.
                     If extension = ".CSV" Then
                         ' Encoding.Default is the system ANSI code page.
-                        Dim objCSV As New IO.StreamReader(filepath, System.Text.Encoding.Default)
-                        mvMaxY = gfGetLinesOfTextFile(filepath)
-                        ' Rows are capped at 10000 to bound the arrays.
-                        If mvMaxY > 10000 Then mvMaxY = 10000
+                        Using objCSV As New IO.StreamReader(filepath, System.Text.Encoding.Default)
+                            mvMaxY = gfGetLinesOfTextFile(filepath)
+                            ' Rows are capped at 10000 to bound the arrays.
+                            If mvMaxY > 10000 Then mvMaxY = 10000
 
-                        i2 = 0
-                        Do While objCSV.Peek >= 0 'ファイルから1行だけ読み込む
-                            Dim eachLine As String = objCSV.ReadLine()
-                            ' Fields are split on every comma, and quotes are not interpreted.
-                            arr_field = Split(eachLine, ",")
+                            i2 = 0
+                            Do While objCSV.Peek >= 0 AndAlso i2 < mvMaxY 'ファイルから1行だけ読み込む
+                                Dim eachLine As String = objCSV.ReadLine()
+                                ' Fields are split on every comma, and quotes are not interpreted.
+                                arr_field = Split(eachLine, ",")
 
-                            ' The first line fixes the column count, capped at 100, and sizes all
-                            ' three arrays. Later lines that are shorter are padded with "" and
-                            ' longer ones are cut.
-                            If mvFirstFlag = True Then
-                                mvMaxX = UBound(arr_field) + 1
-                                If mvMaxX > 100 Then mvMaxX = 100
-                                mvFirstFlag = False
-                                ReDim gvCSVData(mvMaxX, mvMaxY)
-                                ReDim gvOverData(mvMaxY)
-                                ReDim gv印刷行数(mvMaxY)
-                            End If
-
-                            For j = 0 To mvMaxX - 1
-                                If j <= UBound(arr_field) Then
-                                    vl = arr_field(j)
-                                Else
-                                    vl = ""
+                                ' The first line fixes the column count, capped at 100, and sizes all
+                                ' three arrays. Later lines that are shorter are padded with "" and
+                                ' longer ones are cut.
+                                If mvFirstFlag = True Then
+                                    mvMaxX = UBound(arr_field) + 1
+                                    If mvMaxX > 100 Then mvMaxX = 100
+                                    mvFirstFlag = False
+                                    ReDim gvCSVData(mvMaxX, mvMaxY)
+                                    ReDim gvOverData(mvMaxY)
+                                    ReDim gv印刷行数(mvMaxY)
                                 End If
-                                gvCSVData(j, i2) = vl
-                            Next
-                            i2 = i2 + 1
-                        Loop
-                        objCSV.Close()
+
+                                For j = 0 To mvMaxX - 1
+                                    If j <= UBound(arr_field) Then
+                                        vl = arr_field(j)
+                                    Else
+                                        vl = ""
+                                    End If
+                                    gvCSVData(j, i2) = vl
+                                Next
+                                i2 = i2 + 1
+                            Loop
+                            objCSV.Close()
+                        End Using
                     Else
                         Using xw As New ClosedXML.Excel.XLWorkbook(filepath)
                             With DataGridviewEx1
@@ -156,8 +157,8 @@ Public Class CSVSettei
 
                                 xlsWorksheet = xw.Worksheet(SheetName)
 
-                                mvMaxX = xlsWorksheet.LastColumnUsed.ColumnNumber
-                                mvMaxY = xlsWorksheet.LastRowUsed.RowNumber
+                                mvMaxX = If(xlsWorksheet.LastColumnUsed?.ColumnNumber, 0)
+                                mvMaxY = If(xlsWorksheet.LastRowUsed?.RowNumber, 0)
 
                                 If mvMaxX > 100 Then mvMaxX = 100
                                 If mvMaxY > 10000 Then mvMaxY = 10000
@@ -500,10 +501,6 @@ Public Class CSVSettei
 
         Select Case keyCode
             Case gvFuncKeyCode(0)      '印刷
-                ' The flag is cleared so FormClosing does not save the settings and reapply the
-                ' label size a second time.
-                mvTyushiFlag = False
-
                 ret2 = CheckWriteData()
                 If ret2 = False Then
                     Exit Sub
@@ -515,6 +512,10 @@ Public Class CSVSettei
                 If ret2 = False Then
                     Exit Sub
                 End If
+
+                ' The flag is cleared so FormClosing does not save the settings and reapply the
+                ' label size a second time.
+                mvTyushiFlag = False
 
                 Cursor.Current = Cursors.WaitCursor
                 Call gsSetラベルサイズ(gvDeviceName)
@@ -530,8 +531,6 @@ Public Class CSVSettei
                 End If
                 Me.Close()
             Case gvFuncKeyCode(1)      '印刷プレビュー
-                mvTyushiFlag = False
-
                 ret2 = CheckWriteData()
                 If ret2 = False Then
                     Exit Sub
@@ -541,6 +540,8 @@ Public Class CSVSettei
                 If ret2 = False Then
                     Exit Sub
                 End If
+
+                mvTyushiFlag = False
 
                 Cursor.Current = Cursors.WaitCursor
                 Call gsSetラベルサイズ(gvDeviceName)
