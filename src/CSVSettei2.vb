@@ -58,7 +58,7 @@ Public Class CSVSettei2
         Dim replacedata() As Char
         Dim out_flg As Boolean
         Dim hh As Integer
-        Dim csvStreamReader As System.IO.StreamReader
+        Dim csvStreamReader As System.IO.StreamReader = Nothing
 
 
         Dim bgColor As Color = Color.FromArgb(170, 170, 170)
@@ -122,7 +122,7 @@ Public Class CSVSettei2
                             ' following pieces are joined back with "," until a piece ends in a
                             ' quote. For example, a,"b,c",d splits into a / "b / c" / d and comes
                             ' out as a / b,c / d.
-                            Do
+                            Do While i < UBound(z)
                                 i = i + 1
                                 st = st & "," & z(i)
                                 st1 = gfLeft(st, 1)
@@ -131,11 +131,16 @@ Public Class CSVSettei2
                                     Exit Do
                                 End If
                             Loop
-                            st = gfLeft(st, st.Length - 1)
+                            If gfRight(st, 1) = """" Then
+                                st = gfLeft(st, st.Length - 1)
+                            End If
                             st = gfRight(st, st.Length - 1)
                             ' Only fields rebuilt from several pieces are trimmed; a quoted field
                             ' without commas keeps its surrounding spaces.
                             w(cnt) = Trim(st)
+                            cnt = cnt + 1
+                        Else
+                            w(cnt) = z(i)
                             cnt = cnt + 1
                         End If
                     Next
@@ -197,8 +202,8 @@ Public Class CSVSettei2
 
                     ' The sheet is looked up by the name shown in the combo box.
                     Dim sheet As IXLWorksheet = wb.Worksheet(cmbSheet.Items.Item(cmbSheet.SelectedIndex))
-                    mvMaxX = sheet.LastColumnUsed().ColumnNumber()
-                    mvMaxY = sheet.LastRowUsed().RowNumber()
+                    mvMaxX = If(sheet.LastColumnUsed()?.ColumnNumber(), 0)
+                    mvMaxY = If(sheet.LastRowUsed()?.RowNumber(), 0)
 
                     If mvMaxX > 100 Then
                         mvMaxX = 100
@@ -229,7 +234,7 @@ Public Class CSVSettei2
             '列見出し
             For x = 0 To mvMaxX - 1
                 Dim col As New DataGridViewTextBoxColumn
-                col.Name = "clm" & i
+                col.Name = "clm" & x
                 col.HeaderText = x + 1
                 col.Width = 100
                 col.SortMode = DataGridViewColumnSortMode.NotSortable
@@ -278,6 +283,9 @@ Public Class CSVSettei2
             Dim st_err As String
             st_err = ex.Message.ToString
             gsWriteLog(Me.Name & ".ShowExcelFile() error:" & st_err)
+            If csvStreamReader IsNot Nothing Then
+                csvStreamReader.Close()
+            End If
             MsgBox("Excel、CSVファイル読み込み中にエラーが発生しました。" & vbCrLf &
                    "他のプログラムを閉じ、再度実行してください。", vbCritical, "Label Canvas")
         End Try

@@ -105,6 +105,18 @@ Public Class CsvTests
         Next
     End Sub
 
+    ' CSVSettei2 keeps each field of a data file in its column: a comma inside quotes, 5" that only ends in a quote,
+    ' and a quote left open at the end of a line.
+    <Fact>
+    Public Sub DataFile_QuotedFieldsKeepTheirColumns()
+        Dim file As String = Path.Combine(dir, "quoted.csv")
+        IO.File.WriteAllLines(file, {"A,""B,C"",5"",D", "E,""F"})
+
+        CallPrivate(New CSVSettei2(), "ShowExcelFile", file, 0S)
+
+        Assert.Equal({"A", "B,C", "5""", "D", "E", "F"}, {gvCSVData(0, 0), gvCSVData(1, 0), gvCSVData(2, 0), gvCSVData(3, 0), gvCSVData(0, 1), gvCSVData(1, 1)})
+    End Sub
+
     ' 参照 by a barcode item: its column chosen in CSVSettei3 goes into Retsusu, and the first row's value is shown.
     <Fact>
     Public Sub ColumnButton_BindsTheSelectedItemAndShowsTheFirstRow()
