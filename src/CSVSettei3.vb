@@ -176,8 +176,11 @@ Public Class CSVSettei3
         Dim wkX As Integer
         Dim wkY As Integer
 
-        wkX = DataGridviewEx1.CurrentCellAddress.X
+        wkX = e.ColumnIndex
         wkY = DataGridviewEx1.CurrentCellAddress.Y
+        If wkX < 0 Then
+            Exit Sub
+        End If
 
         ' The length check scans every data row, not only the rows shown in the grid.
         If gvCSVDataH.controltype(0) = 1 Then
