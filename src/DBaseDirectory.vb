@@ -213,7 +213,9 @@ SstDirEnd:
                         If gvBiginActive Then
                             gvApriEnd = True
                             Me.Close()
+                            Exit Sub
                         Else
+                            gvDataPath = buf
                             Exit Sub
                         End If
                     End If
