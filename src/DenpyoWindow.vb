@@ -298,7 +298,7 @@ Public Class DenpyoWindow
         Dim R As Short
 
         R = DataGridView1.CurrentCellAddress.Y
-        If R = -1 Then Exit Sub
+        If R < 1 Then Exit Sub
         ' Subtract 1 to skip the header row. R is -1 when no cell is current.
         gv伝票.DenpyoNo = mvDenpyoNo(R - 1)
         gv伝票.FileName = mvFilePath(R - 1)

@@ -68,6 +68,9 @@ Public Class CommandTests
         tm.Start()
     End Sub
 
+    ''' <summary>What Enter on the list's drawn sort row threw: it opens no label.</summary>
+    Private mvSortRowEnter As Exception
+
     ''' <summary>
     ''' Searches DenpyoWindow's list by title and today's date, picked with カレンダー after the box was ticked on
     ''' another day, and picks the first row, as a user does.
@@ -84,6 +87,8 @@ Public Class CommandTests
                                                                              End Sub)
                                               CallPrivate(d, "btnCalendar_Click", d.btnCalendar, EventArgs.Empty)
                                               CallPrivate(d, "btnClick", 0)
+                                              d.DataGridView1.CurrentCell = d.DataGridView1.Rows(0).Cells(0)
+                                              mvSortRowEnter = Record.Exception(Sub() CallPrivate(d, "DataGridView1_KeyDown", d.DataGridView1, New KeyEventArgs(Keys.Enter)))
                                               d.DataGridView1.CurrentCell = d.DataGridView1.Rows(1).Cells(0)
                                               CallPrivate(d, "SelectUser")
                                           End Sub)
@@ -171,6 +176,7 @@ Public Class CommandTests
         Menu("ToolStripMenuItem_Read")
 
         AssertSameObjects(before)
+        Assert.Null(mvSortRowEnter)
         Assert.Equal(no, F("mvDenpyoNo"))
         Assert.Equal(Path.Combine(dir, "見本.mve"), F("mvFilePath"))
         Assert.Equal(400.0!, gvLabelInfo.LabelWidthpix)
