@@ -665,9 +665,9 @@ ErrTrap:
 
             X = .Count
             .Append("meisaino", ADOX.DataTypeEnum.adInteger, 0)        '１  (   0)
-            ' This loop starts at 0, not at X, so it sets Default 0 on the text column meisyo as
-            ' well as on meisaino.
-            For i = 0 To .Count - 1
+            ' This loop starts at X, so it sets Default 0 on meisaino only and not on the text
+            ' column meisyo.
+            For i = X To .Count - 1
                 oDBSakusei.Tables(tn).Columns(i).Properties("Default").Value = 0
             Next i
 
