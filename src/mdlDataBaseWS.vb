@@ -59,14 +59,18 @@ Module mdlDataBaseWS
 		
 		Exit Sub
 		
-' Error &H80004005 from any step above lands here, not only from the first Open. The file is
-' created, the empty tables are built, and the connection is closed again, because Resume re-runs
-' the failing statement. When the file was missing, that statement is the Open call, which then
-' must find the connection closed.
+' Error &H80004005 from any step above lands here, not only from the first Open. Only while the
+' connection is still closed is the file created, the empty tables built, and the connection closed
+' again, because Resume re-runs the failing statement. When the file was missing, that statement is
+' the Open call, which then must find the connection closed.
 Error_Renamed: 
 		Select Case Err.Number
 			
 			Case &H80004005
+				If gvConnectY Is Nothing OrElse gvConnectY.State <> ADODB.ObjectStateEnum.adStateClosed Then
+					Call MsgBox("gsOpenDBaseSY：" & ErrorToString(Err.Number) & "(" & CStr(Err.Number) & ")")
+					End
+				End If
 				'Access指定ＤＢがない場合
 				' 空のLBYを作成
 				objectAccess = CreateObject("ADOX.Catalog")
@@ -867,9 +871,9 @@ Error_Renamed:
         Else
             'SQLSERVER
 
-            s = "ALTER TABLE システム ADD Daisu    integer DEFAULT 0"
+            s = "EXEC sp_rename 'FormPosition.[Top]', 'TopPosition', 'COLUMN'"
             gvConnectY.Execute(s)
-            s = "ALTER TABLE システム ADD CardCom2 integer DEFAULT 0"
+            s = "EXEC sp_rename 'FormPosition.[Left]', 'LeftPosition', 'COLUMN'"
             gvConnectY.Execute(s)
 
         End If
@@ -1229,6 +1233,8 @@ Error_Renamed:
         Dim org As Catalog
         Dim col As Columns
         Dim key As Key
+
+        On Error GoTo Error_Renamed
 
         org = New Catalog
         org.let_ActiveConnection(db)

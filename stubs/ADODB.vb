@@ -46,6 +46,11 @@ Namespace ADODB
         adCmdStoredProc = 4
     End Enum
 
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
     ''' <summary>Shared helpers: errors, connection strings, SQL rewrites, type mapping.</summary>
     Friend Module AdoCore
         Public Const E_FAIL As Integer = &H80004005
@@ -510,6 +515,12 @@ Namespace ADODB
             Exec(If(level = 0, "COMMIT", "RELEASE level" & level))
         End Sub
 
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(sq Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
+
         Public ReadOnly Property Properties As Properties
             Get
                 Dim p As New Properties()
@@ -673,6 +684,12 @@ Namespace ADODB
             Get
                 Check()
                 Return Not adding AndAlso pos >= rows.Count
+            End Get
+        End Property
+
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(names Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
             End Get
         End Property
 
