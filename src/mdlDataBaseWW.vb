@@ -106,12 +106,11 @@ CreateT_Err:
             Resume
         End If
 
-        ' For this error code both the work file and its log file are deleted before the failing
-        ' statement is retried.
+        ' For this error code the work file and its log file are deleted when present, and the
+        ' error is then reported below.
         If (Err.Number = &H80040E14) Then
-            Kill(gvWorkPath & "LBW.LB")      ' ファイルを削除します。
-            Kill(gvWorkPath & "LBW_log.ldf") ' ファイルを削除します。
-            Resume
+            If (Dir(gvWorkPath & "LBW.LB") <> "") Then Kill(gvWorkPath & "LBW.LB") ' ファイルを削除します。
+            If (Dir(gvWorkPath & "LBW_log.ldf") <> "") Then Kill(gvWorkPath & "LBW_log.ldf") ' ファイルを削除します。
         End If
 
         ' Any other error shows its text and number, and End then terminates the whole
