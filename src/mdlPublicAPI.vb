@@ -31,6 +31,7 @@ Module mdlPublicAPI
 
     #Region "Sub Class関数に関するAPI "
     Public Declare Function ImmGetCompositionString Lib "imm32.dll" Alias "ImmGetCompositionStringA" (ByVal hIMC As Int32, ByVal dw As Int32, ByRef lpv As String, ByVal dw2 As Int32) As Int32
+    Private Declare Function ImmGetCompositionStringW Lib "imm32.dll" (ByVal hIMC As Int32, ByVal dw As Int32, ByRef lpv As Byte, ByVal dw2 As Int32) As Int32
     Public Declare Function ImmGetOpenStatus Lib "imm32.dll" (ByVal hIMC As Int32) As Int32
     Public Declare Function ImmGetContext Lib "imm32.dll" (ByVal hwnd As Int32) As Int32
     Public Declare Function ImmReleaseContext Lib "imm32.dll" (ByVal hwnd As Int32, ByVal hIMC As Int32) As Int32
@@ -40,8 +41,8 @@ Module mdlPublicAPI
     ''' as it is installed, or the garbage collector may free it. SetWindowLong2 takes a plain
     ''' number so a saved procedure can be put back.
     ''' </summary>
-    Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hWnd As IntPtr, ByVal nIndex As Long, ByVal dwNewLong As WindowProcDelegate) As Long
-    Public Declare Function SetWindowLong2 Lib "user32" Alias "SetWindowLongA" (ByVal hWnd As IntPtr, ByVal nIndex As Long, ByVal dwNewLong As Long) As Long
+    Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hWnd As IntPtr, ByVal nIndex As Int32, ByVal dwNewLong As WindowProcDelegate) As Int32
+    Public Declare Function SetWindowLong2 Lib "user32" Alias "SetWindowLongA" (ByVal hWnd As IntPtr, ByVal nIndex As Int32, ByVal dwNewLong As Int32) As Int32
     Public Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hwnd As IntPtr, ByVal nIndex As Integer) As Integer
     Public Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As Integer, ByVal hwnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
@@ -94,7 +95,7 @@ Module mdlPublicAPI
     Public Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As Int32, ByVal wMsg As Int32, ByVal wParam As Int32, ByVal lParam As Int32) As Int32
     Public Declare Function GetComputerName Lib "KERNEL32" Alias "GetComputerNameA" (ByVal lpBuffer As String, ByRef nSize As Int32) As Int32
     Public Declare Function gethostbyaddr Lib "wsock32.dll" (ByVal strIP As String) As Int32
-    Public Declare Function lstrcpy Lib "kernel32.add" Alias "lstrcpyA" (ByRef lpString1 As String, ByRef lpString2 As String) As Int32
+    Public Declare Function lstrcpy Lib "kernel32" Alias "lstrcpyA" (ByRef lpString1 As String, ByRef lpString2 As String) As Int32
     Public Declare Function WSACleanup Lib "wsock32.dll" () As Int32
     Public Declare Function LDPort Lib "LDAutoScan.dll" (ByRef buf As String, ByVal c As Int32, ByRef c_Needed As Int32, ByRef n As Int32) As Int32
     ''' <summary>
@@ -150,7 +151,7 @@ Module mdlPublicAPI
     Public Const MERGECOPY As Integer = &HC000CA ' (DWORD) dest = (source AND pattern)
     Public Const MERGEPAINT As Integer = &HBB0226 ' (DWORD) dest = (NOT source) OR dest
     Public Const PATCOPY As Integer = &HF00021 ' (DWORD) dest = pattern
-    Public Const PATPAINT As Integer = &HF80A09 ' (DWORD) dest = DPSnoo
+    Public Const PATPAINT As Integer = &HFB0A09 ' (DWORD) dest = DPSnoo
     Public Const PATINVERT As Integer = &H5A0049 ' (DWORD) dest = pattern XOR dest
     Public Const DSTINVERT As Integer = &H550009 ' (DWORD) dest = (NOT dest)
     Public Const BLACKNESS As Short = &H42 ' (DWORD) dest = BLACK
@@ -557,10 +558,10 @@ Module mdlPublicAPI
                     ' Called with a zero buffer, this returns the byte size of the composition
                     ' string. ReDim sets the upper bound, so the buffer gets one byte more than
                     ' that size, e.g. 6 becomes 7 bytes.
-                    AreaLen = ImmGetCompositionString(i, GCS_COMPSTR, 0, 0)
+                    AreaLen = ImmGetCompositionStringW(i, GCS_COMPSTR, 0, 0)
                     ReDim Areas(AreaLen)
-                    ImmGetCompositionString(i, GCS_COMPSTR, Areas(0), AreaLen)
-                    JapCharW = System.Text.Encoding.Unicode.GetString(Areas)
+                    ImmGetCompositionStringW(i, GCS_COMPSTR, Areas(0), AreaLen)
+                    JapCharW = System.Text.Encoding.Unicode.GetString(Areas, 0, AreaLen)
 
                     JapCharWW = gfGetUnicode(JapCharW)
 
@@ -1134,7 +1135,7 @@ Module mdlPublicAPI
         GNewCursor = LoadCursorFromFile(gvWindowsPath & "\CURSORS\HOURGLAS.ANI")
         Dim cur As Int32 = SetCursor(GNewCursor)
         ' SetCursor returns the cursor it replaced, so zero here means no cursor was set before.
-        If cur = 0 Then                                'もしカーソルが０なら
+        If cur = 0 Or Val(GNewCursor) = 0 Then                                'もしカーソルが０なら
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         End If
     End Sub
@@ -1158,7 +1159,7 @@ Module mdlPublicAPI
     Public Function gsLoadStrechPicture(ByVal hdc As Int32, ByVal x As Int32, ByVal Y As Int32, ByVal nWidth As Int32, ByVal nHeight As Int32, ByVal hSrcDC As Int32, ByVal xSrc As Int32, ByVal ySrc As Int32, ByVal nSrcWidth As Int32, ByVal nSrcHeight As Int32, ByVal dwRop As Int32) As Int32
         Dim lRtn As Int32
 
-        lRtn = CInt(StretchBlt(hdc, x, Y, nWidth, nHeight, hSrcDC, xSrc, ySrc, nSrcWidth, nSrcHeight, SRCCOPY))
+        lRtn = CInt(StretchBlt(hdc, x, Y, nWidth, nHeight, hSrcDC, xSrc, ySrc, nSrcWidth, nSrcHeight, dwRop))
 
         gsLoadStrechPicture = lRtn
 
@@ -1169,9 +1170,12 @@ Module mdlPublicAPI
 
         swfile = FileSystem.FreeFile
         FileSystem.FileOpen(swfile, s, OpenMode.Binary, OpenAccess.Read)
-        ' FileGet positions are 1-based, so this reads from the first byte of the file.
-        FileGet(swfile, sBmpHead, 1)
-        FileClose(swfile)
+        Try
+            ' FileGet positions are 1-based, so this reads from byte 15, just past the 14-byte file header.
+            FileGet(swfile, sBmpHead, 15)
+        Finally
+            FileClose(swfile)
+        End Try
 
         x = sBmpHead.biWidth
         Y = sBmpHead.biHeight
