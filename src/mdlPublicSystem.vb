@@ -122,6 +122,7 @@ Module mdlPublicSystem
                     If .Fields("Code").Value <> gfCommaEdit(i, beam, 0, 2, 0) Then .Close() : Exit For
                     .MoveNext()
                 Next
+                If .State = ObjectStateEnum.adStateOpen Then .Close()
             End With
             no = i
         End If
@@ -176,8 +177,10 @@ Module mdlPublicSystem
         dat = shim + 1
         ' A month-end closing of 31 gives day 1, and because the full offset was kept the date
         ' lands on the first of the next month. Example: the 15th of March with vl 1 and closing
-        ' day 31 gives the 1st of April.
-        dat = (dat Mod 31)
+        ' day 31 gives the 1st of April. A day past the month's end, such as the 31st of April,
+        ' becomes the 1st of the next month.
+        If dat > 31 Then dat = 1
+        If dat > Date.DaysInMonth(2000 + yy, mm) Then mm += 1 : dat = 1
 
         dt = gfYYYYMMDD(yy, mm, dat)
 
@@ -217,7 +220,7 @@ Exit_gfRef締日日付:
     Public Function gfDataBackup(ByRef dn As String) As Boolean
         Dim fn As String, dirs(5) As String
         Dim sn As Int16, i As String, w As String
-        Dim m As Int16
+        Dim m As Int16, cl As Boolean
 
         On Error GoTo ERROR_gfDataBackup
 
@@ -284,14 +287,16 @@ Exit_gfRef締日日付:
         End If
 
         ' The data files are closed before they are copied and reopened afterwards. An error jumps
-        ' to the handler, which does not reopen them.
+        ' to the handler, which reopens them.
         Call gsCloseDataBase()                                                                  'データベースのクローズ
+        cl = True
         w = dirs(5)
         MkDir(dirs(5))
         FileCopy(gvDataPath & "LBD.LB", dirs(5) & "\" & "LBD.LB")
         FileCopy(gvDataPath & "LBM.LB", dirs(5) & "\" & "LBM.LB")
         FileCopy(gvDataPath & "LBS.LB", dirs(5) & "\" & "LBS.LB")
         FileCopy(gvDataPath & "LBH.LB", dirs(5) & "\" & "LBH.LB")
+        cl = False
         Call gsOpenDataBase()                                                                   'データベースのオープン
         gfDataBackup = True
 
@@ -300,6 +305,7 @@ Exit_gfRef締日日付:
 
 ERROR_gfDataBackup:
         MsgBox(ErrorToString(Err.Number) & "(" & Err.Number & ")" & vbCr & w, MsgBoxStyle.Critical, "Label Canvas")
+        If cl Then Call gsOpenDataBase()
         Cursor.Current = Cursors.Default
     End Function
 
@@ -314,7 +320,7 @@ ERROR_gfDataBackup:
     Public Function gfDataBackup2(ByRef dn As String) As Boolean
         Dim fn As String, dirs(5) As String
         Dim sn As Int16, i As String, w As String
-        Dim m As Int16, k As String, pn As Int16
+        Dim m As Int16, k As String, pn As Int16, cl As Boolean
 
         On Error GoTo ERROR_gfDataBackup2
 
@@ -427,6 +433,7 @@ ERROR_gfDataBackup:
         End If
 
         Call gsCloseDataBase()                                                                  'データベースのクローズ
+        cl = True
 
         w = dirs(5)
         MkDir(dirs(5))
@@ -436,6 +443,7 @@ ERROR_gfDataBackup:
         FileCopy(gvDataPath & "LBM.LB", dirs(5) & "\" & "LBM.LB")
         FileCopy(gvDataPath & "LBS.LB", dirs(5) & "\" & "LBS.LB")
         FileCopy(gvDataPath & "LBH.LB", dirs(5) & "\" & "LBH.LB")
+        cl = False
         Call gsOpenDataBase()                                                                   'データベースのオープン
 
         ' A second copy is also written to the gfDataBackup location, and its result does not
@@ -449,6 +457,7 @@ ERROR_gfDataBackup:
 
 ERROR_gfDataBackup2:
         MsgBox(ErrorToString(Err.Number) & "(" & Err.Number & ")" & vbCr & w, MsgBoxStyle.Critical, "Label Canvas")
+        If cl Then Call gsOpenDataBase()
         Cursor.Current = Cursors.Default
     End Function
 
@@ -507,7 +516,14 @@ ERROR_gfDataBackup2:
                         MsgBox("gsPut伝票番号：" & fm.Name & " は Select Case に追加しないといけないでちゅネ...  By 鉄人")
                         End
                 End Select
-                .Update()
+                Try
+                    .Update()
+                Catch
+                    If .EditMode <> EditModeEnum.adEditNone Then .CancelUpdate()
+                    .Close()
+                    gvConnectS.RollbackTrans()
+                    Throw
+                End Try
                 .Close()
             End If
         End With
@@ -572,7 +588,14 @@ ERROR_gfDataBackup2:
                     MsgBox("gsPut顧客番号：" & fm.Name & " は Select Case に追加しないといけないでちゅネ...  By 鉄人")
                     End
             End Select
-            .Update()
+            Try
+                .Update()
+            Catch
+                If .EditMode <> EditModeEnum.adEditNone Then .CancelUpdate()
+                .Close()
+                gvConnectS.RollbackTrans()
+                Throw
+            End Try
             .Close()
         End With
 

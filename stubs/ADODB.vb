@@ -51,6 +51,12 @@ Namespace ADODB
         adStateOpen = 1
     End Enum
 
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+        adEditAdd = 2
+    End Enum
+
     ''' <summary>Shared helpers: errors, connection strings, SQL rewrites, type mapping.</summary>
     Friend Module AdoCore
         Public Const E_FAIL As Integer = &H80004005
@@ -515,6 +521,13 @@ Namespace ADODB
             Exec(If(level = 0, "COMMIT", "RELEASE level" & level))
         End Sub
 
+        Public Sub RollbackTrans()
+            If level = 0 Then Throw Fail(DB_E_ERRORSINCOMMAND, "No transaction is active.")
+            level -= 1
+            Exec(If(level = 0, "ROLLBACK", "ROLLBACK TO level" & level))
+            If level > 0 Then Exec("RELEASE level" & level)
+        End Sub
+
         Public ReadOnly Property State As ObjectStateEnum
             Get
                 Return If(sq Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
@@ -692,6 +705,20 @@ Namespace ADODB
                 Return If(names Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
             End Get
         End Property
+
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                Check()
+                Return If(buffer Is Nothing, EditModeEnum.adEditNone, If(adding, EditModeEnum.adEditAdd, EditModeEnum.adEditInProgress))
+            End Get
+        End Property
+
+        ''' <summary>Drops the added or edited row that Update has not written.</summary>
+        Public Sub CancelUpdate()
+            Check()
+            buffer = Nothing
+            adding = False
+        End Sub
 
         Public ReadOnly Property RecordCount As Integer
             Get
