@@ -91,10 +91,9 @@ Module mdlSyuketsu
                 .Fields("日付").Value = w_date
                 .Fields("Youbi").Value = w_youbi
                 .Update()
-                ' The end date is included, and the loop stops only on an exact string match.
-                ' dt(1) must therefore be reachable from dt(0) in whole days and be in the same
-                ' text form that gfDateAdd returns.
-                If w_date = dt(1) Then Exit Do
+                ' The end date is included, and the loop stops once the date text reaches or
+                ' passes dt(1). dt(1) should be in the same text form that gfDateAdd returns.
+                If w_date >= dt(1) Then Exit Do
                 w_date = gfDateAdd("d", 1, w_date)
             Loop
             .Close()
