@@ -25,11 +25,10 @@ Public Class wndCalendar
         Dim strYYMM As String
         Dim arrYYMM() As String
 
-        ' Date-to-String uses the current culture; the split needs year/month/day with "/"
-        ' separators, else parts fail or misorder.
-        strYYMM = MonthCalendar1.SelectionStart
+        ' The date is formatted as year/month/day with "/" separators, independent of the
+        ' current culture, so the split yields the parts in order.
+        strYYMM = MonthCalendar1.SelectionStart.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture)
         arrYYMM = strYYMM.Split("/")
-        ' Eight digits only when month and day are zero-padded.
         gvReturnVal = arrYYMM(0) & arrYYMM(1) & arrYYMM(2)
         Me.Close()
     End Sub
