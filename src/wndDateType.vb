@@ -155,11 +155,13 @@ Public Class wndDateType
                 SendKeys.SendWait("{TAB}")
 
                 KeyCode = 0
+                e.SuppressKeyPress = True
 
             Case System.Windows.Forms.Keys.Up
                 SendKeys.SendWait("+{TAB}")
 
                 KeyCode = 0
+                e.SuppressKeyPress = True
 
         End Select
 
