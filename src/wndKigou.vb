@@ -153,12 +153,12 @@ Public Class wndKigou
         rd.Open(strSQL, gvConnectM)
 
         With rd
-            ' With no settei row nothing is stored, yet True is still returned and the form
-            ' closes.
-            If Not .EOF Then
-                .Fields("kigou").Value = kigou.Text
-                .Update()
+            ' With no settei row a new row is added so the text is still stored.
+            If .EOF Then
+                .AddNew()
             End If
+            .Fields("kigou").Value = kigou.Text
+            .Update()
             .Close()
         End With
         Write設定 = True
