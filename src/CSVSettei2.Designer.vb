@@ -128,6 +128,7 @@ Partial Class CSVSettei2
         Me.Controls.Add(Me.cmbSheet)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "CSVSettei2"

@@ -94,6 +94,7 @@ Partial Class CSVSettei3
         Me.Controls.Add(Me.DataGridviewEx1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "CSVSettei3"
