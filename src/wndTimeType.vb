@@ -40,6 +40,7 @@ Public Class wndTimeType
         hMenu = GetSystemMenu(Me.Handle, CType(0, IntPtr))
         RemoveMenu(hMenu, SC_CLOSE, 0)
 
+        Me.KeyPreview = True
         ReDim FunctionKey(0)
         ReDim btnType(1)
         FunctionKey(0) = _FunctionKey_0
@@ -126,9 +127,11 @@ Public Class wndTimeType
             Case System.Windows.Forms.Keys.Down
                 System.Windows.Forms.SendKeys.SendWait("{TAB}")
                 KeyCode = 0
+                eventArgs.SuppressKeyPress = True
             Case System.Windows.Forms.Keys.Up
                 System.Windows.Forms.SendKeys.SendWait("+{TAB}")
                 KeyCode = 0
+                eventArgs.SuppressKeyPress = True
         End Select
     End Sub
     '---------------------------------------------------------------------------------------

@@ -311,6 +311,20 @@ Public Class PanelTests
         Assert.Equal(0, gvControl(i).TextType)
         Assert.Equal("ABC", gvControl(i).Text)
         Assert.True(w.optMojiT_0.Checked)
+
+        ' F12 while a control of the time dialog has the focus: the dialog sees the key first and cancels
+        Dim byKey As Boolean
+        OnDialog(Of wndTimeType)(Sub(f)
+                                     Dim closing As Boolean
+                                     AddHandler f.FormClosing, Sub() closing = True
+                                     CallPrivate(f.ActiveControl, "WndProc", Message.Create(f.ActiveControl.Handle, &H100, New IntPtr(Keys.F12), IntPtr.Zero))
+                                     byKey = closing
+                                     If Not byKey Then f.Close()
+                                 End Sub)
+        w.optMojiT_3.Checked = True
+
+        Assert.True(byKey)
+        Assert.Equal(0, gvControl(i).TextType)
     End Sub
 
     <Fact>
