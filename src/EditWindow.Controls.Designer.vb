@@ -1,6 +1,70 @@
 Partial Class EditWindow
     Inherits System.Windows.Forms.Form
 
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents txtQR As System.Windows.Forms.TextBox
+    Friend WithEvents cmbFont As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbBarCodeSyurui As System.Windows.Forms.ComboBox
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Save As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Read As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbFillPattern As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbGazouBai As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolStripMenuItem_New As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Clear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VScrollBar1 As System.Windows.Forms.VScrollBar
+    Friend WithEvents HScrollBar1 As System.Windows.Forms.HScrollBar
+    Friend WithEvents picMemoriV As System.Windows.Forms.PictureBox
+    Friend WithEvents picMemoriH As System.Windows.Forms.PictureBox
+    Friend WithEvents cmbKaitenFont As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbKaitenBC As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbKaitenQR As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMojisu As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripMenuItem_End As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Settei As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Version As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LabelEx1 As labelEx
+    Friend WithEvents cmbZoom As ComboBox
+    Friend WithEvents lblZoom As labelEx
+    Friend WithEvents ToolStripMenuItem_SaveN As ToolStripMenuItem
+    Friend WithEvents btnCSVSelect As Button
+    Friend WithEvents pnlCSV As Panel
+    Friend WithEvents pnlZoom As Panel
+    Friend WithEvents lblCSVFile As TextBox
+    Friend WithEvents optMojiT_3 As RadioButton
+    Friend WithEvents optMojiT_2 As RadioButton
+    Friend WithEvents cmbBarCodeFont As ComboBox
+    Friend WithEvents cmbQRCodeFont As ComboBox
+    Friend WithEvents btnPrinterPropaty As Button
+    Friend WithEvents lblDenpyoNo As labelEx
+    Friend WithEvents Hizuke As labelEx
+    Friend WithEvents LabelEx2 As labelEx
+    Friend WithEvents grpFont As Panel
+    Friend WithEvents pnlMojiTop As Panel
+    Friend WithEvents grpSen As Panel
+    Friend WithEvents pnlLineTop As Panel
+    Friend WithEvents grpBarCode As Panel
+    Friend WithEvents pnlBCTop As Panel
+    Friend WithEvents LabelEx3 As labelEx
+    Friend WithEvents grpQRCode As Panel
+    Friend WithEvents pnlQRTop As Panel
+    Friend WithEvents grpGazou As Panel
+    Friend WithEvents pnlGazouTop As Panel
+    Friend WithEvents pnlPrinterName As Panel
+    Friend WithEvents lblPrinter As labelEx
+    Friend WithEvents picButtonU_0 As PictureBox
+    Friend WithEvents picButtonD_0 As PictureBox
+    Friend WithEvents Panel23 As Panel
+    Friend WithEvents picButtonU_6 As PictureBox
+    Friend WithEvents picButtonD_6 As PictureBox
+    Friend WithEvents picButtonU_5 As PictureBox
+    Friend WithEvents picButtonD_5 As PictureBox
+    Friend WithEvents picButtonU_4 As PictureBox
+    Friend WithEvents picButtonD_4 As PictureBox
+    Friend WithEvents picButtonU_3 As PictureBox
+    Friend WithEvents picButtonD_3 As PictureBox
+    Friend WithEvents picButtonU_2 As PictureBox
     Friend WithEvents picButtonD_2 As System.Windows.Forms.PictureBox
     Friend WithEvents picButtonU_1 As System.Windows.Forms.PictureBox
     Friend WithEvents picButtonD_1 As System.Windows.Forms.PictureBox
