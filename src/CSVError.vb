@@ -13,9 +13,9 @@ Public Class CSVError
     '***Xボタン無効化***
     Dim hSysMenu As IntPtr
     hSysMenu = GetSystemMenu(Me.Handle, CType(0, IntPtr))
-    ' &HF060 is SC_CLOSE; removing it disables the X button, so the dialog closes only through F1
-    ' or F12, which set gvReturnVal.
-    RemoveMenu(hSysMenu, CType(&HF060L, IntPtr), CType(0L, IntPtr))
+    ' Removing SC_CLOSE disables the X button, so the dialog closes only through F1 or F12, which
+    ' set gvReturnVal.
+    RemoveMenu(hSysMenu, CType(SC_CLOSE, IntPtr), CType(0L, IntPtr))
 
     'フォームの位置を設定
     gsFormPosition(Me, Nothing)

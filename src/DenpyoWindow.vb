@@ -473,8 +473,8 @@ Public Class DenpyoWindow
     End Sub
 
     Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown
-        ' 13 is the Enter key. It opens the current row just as a click does.
-        If e.KeyCode = 13 Then
+        ' Enter opens the current row just as a click does.
+        If e.KeyCode = Keys.Enter Then
             SelectUser()
         End If
     End Sub

@@ -567,11 +567,10 @@ Module mdlPublicAPI
 
                     If JapCharWW <> vbNullString Then
 
-                        ' 512 is &H200, the GCS_RESULTREADSTR flag declared above.
-                        AreaLen = ImmGetCompositionString(i, 512, 0, 0)
+                        AreaLen = ImmGetCompositionString(i, GCS_RESULTREADSTR, 0, 0)
                         ReDim Areas(AreaLen)
 
-                        ImmGetCompositionString(i, 512, Areas(0), AreaLen)
+                        ImmGetCompositionString(i, GCS_RESULTREADSTR, Areas(0), AreaLen)
                         JapCharB = System.Text.Encoding.Unicode.GetBytes(JapCharW)
                         JapCharWWW = System.Text.Encoding.Unicode.GetString(JapCharB)
                         JapCharW = JapCharWWW
@@ -1141,8 +1140,8 @@ Module mdlPublicAPI
     End Sub
     Public Sub gsOpenGISHPonIE(ByVal fm As Form, ByVal st As String)
 
-        ' "open" passes st to its default handler, and 1 is SW_SHOWNORMAL.
-        ShellExecute(fm.Handle.ToInt32, "open", st, vbNullString, vbNullString, 1)
+        ' "open" passes st to its default handler.
+        ShellExecute(fm.Handle.ToInt32, "open", st, vbNullString, vbNullString, SW_SHOWNORMAL)
     End Sub
 
     Public Function gsMakeDirectory(ByVal st As String) As Int32
