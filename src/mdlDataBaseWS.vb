@@ -67,7 +67,7 @@ Error_Renamed:
 		Select Case Err.Number
 			
 			Case &H80004005
-				If gvConnectY Is Nothing OrElse gvConnectY.State <> ADODB.ObjectStateEnum.adStateClosed Then
+				If gvConnectY.State <> ADODB.ObjectStateEnum.adStateClosed Then
 					Call MsgBox("gsOpenDBaseSY：" & ErrorToString(Err.Number) & "(" & CStr(Err.Number) & ")")
 					End
 				End If
