@@ -4650,9 +4650,9 @@ ErrorHandler:
     Public Function Modules16(ByVal v As String) As String
 
         ' v must already carry its start and stop characters. Positions in the 20-character table
-        ' are summed, the check character is taken at position 16 minus the sum modulo 16, and it
-        ' goes in before the last character: 'A12B' sums 16 + 1 + 2 + 17 = 36, 36 mod 16 is 4,
-        ' position 12 is ':', giving 'A12:B'.
+        ' are summed, the check character is taken at position 16 minus the sum modulo 16 (0 for a
+        ' multiple of 16), and it goes in before the last character: 'A12B' sums 16 + 1 + 2 + 17 = 36,
+        ' 36 mod 16 is 4, position 12 is ':', giving 'A12:B'.
         Dim tx As Object
         Dim sum As Integer = 0
         Dim k As Int16
@@ -4685,7 +4685,7 @@ ErrorHandler:
 
         '16で割った余りを16から引く
         k = sum Mod 16
-        q = gfStrMid(tx, 16 - k + 1, 1)
+        q = gfStrMid(tx, (16 - k) Mod 16 + 1, 1)
 
         Modules16 = gfLeft(v, gfStrLen(v) - 1) & q & gfRight(v, 1)
     End Function

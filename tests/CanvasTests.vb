@@ -142,12 +142,19 @@ Public Class CanvasTests
         f.txtBarCode.Text = "490000000003"
         Mouse("Down", Pt(440, 500))
         Mouse("Up", Pt(440, 500))
+        ' NW-7: A12345B sums to 48, a multiple of 16, so its check character is 0
+        Tool(4)
+        f.cmbBarCodeSyurui.SelectedIndex = 1
+        f.txtBarCode.Text = "A12345B"
+        Mouse("Down", Pt(440, 700))
+        Mouse("Up", Pt(440, 700))
 
         Assert.Equal(4S, gvControl(0).t)
         Assert.Equal(gvControl(0).x0 + gvControl(0).w, gvControl(0).waku_x1)
         Dim read As String() = Decode()
         Assert.Contains("4902102072618%", read)
         Assert.Contains("4900000000030", read)
+        Assert.Contains("123450", read)
         ' the JAN's 95 modules reach the end of its frame
         Assert.True(Dark(gvControl(1).waku_x1 - 1, gvControl(1).y0 + 4))
     End Sub
