@@ -1504,7 +1504,7 @@ ErrorHandler:
         Next
 
         ' 移動先が見つからない場合
-        If nt = 0 Then
+        If Not fg Then
             ' 先頭または最後のTabIndexを取得する
             nt = GetTabIndex(fm, kc)
         End If
