@@ -619,7 +619,7 @@ Public Class CSVSettei
         iX = DataGridviewEx1.CurrentCellAddress.X
         iY = DataGridviewEx1.CurrentCellAddress.Y
 
-        If gvCSVDataH.controltype(mvOldY) = CShort(LABEL_TEXTTYPE.LABEL_CSV) Then
+        If gvCSVDataH.controltype(mvOldY) = gcTypeText Then
             '桁数オーバーのチェック
             OverNum = 0
             ' gv印刷行数 was sized with mvMaxY, so it has mvMaxY + 1 slots. Only slots 0 to mvMaxY - 1
